@@ -7,7 +7,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Calls label20_Click so that the first page of this tab is selected as well.
     ''' </summary>
-    Private Sub label12_Click(sender As Object, e As EventArgs)
+    Private Sub label12_Click(sender As Object, e As EventArgs) Handles Label12.Click
         Label16.ForeColor = Color.WhiteSmoke
         Label15.ForeColor = Color.WhiteSmoke
         Label12.ForeColor = Color.DarkGray
@@ -20,10 +20,10 @@ Partial Public Class Form1
         Panel4.BackColor = Color.Transparent
         procsettab.BringToFront()
     End Sub
-    Private Sub label12_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub label12_MouseEnter(sender As Object, e As EventArgs) Handles Label12.MouseEnter
         Label12.Font = New Drawing.Font("Segoe UI", 12, FontStyle.Bold)
     End Sub
-    Private Sub label12_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub label12_MouseLeave(sender As Object, e As EventArgs) Handles Label12.MouseLeave
         ' DarkGray marks the selected tab. Its label stays bold when the mouse leaves.
         If Label12.ForeColor = Color.DarkGray Then
         Else

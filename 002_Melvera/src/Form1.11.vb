@@ -37,6 +37,7 @@ Partial Public Class Form1
             Loop
 
             readncheck = False
+            element = item
             On Error Resume Next
 
             Dim ext = Path.GetExtension(item).ToLower
@@ -163,19 +164,19 @@ Partial Public Class Form1
                 localways.Remove(item)
                 If My.Settings.fgaction = "Clean" Or My.Settings.fgaction = "Quarantine" Or My.Settings.fgaction = "Remove" Then
 
-                    Invoke(New MethodInvoker(Sub() trojanit.Visible = True))
+                    Invoke(New myDelegate(AddressOf resultstabclean))
                     If My.Settings.gamemode = False Then
                         rtpalert = True
-                        Invoke(New MethodInvoker(Sub() position.Show()))
-                        Invoke(New MethodInvoker(Function() rtpthreat.ShowDialog()))
+                        Invoke(New myDelegate(AddressOf rtpalerttab))
+                        Invoke(New myDelegate(AddressOf rtpalert1))
                     Else
 
                     End If
                 ElseIf My.Settings.fgaction = "Ask the User" Then
                     If My.Settings.gamemode = False Then
                         rtpalert = True
-                        Invoke(New MethodInvoker(Sub() nothing2.Show()))
-                        Invoke(New MethodInvoker(Function() rtpthreat2.ShowDialog()))
+                        Invoke(New myDelegate(AddressOf resultstabremove))
+                        Invoke(New myDelegate(AddressOf rtpalert2))
 
                     Else
 
@@ -200,9 +201,9 @@ Partial Public Class Form1
 
                                                     rtpalert = True
                                                     localways.Remove(item)
-                                                    Invoke(New MethodInvoker(Sub() bytt.Text = bytes(3)))
-                                                    Invoke(New MethodInvoker(Sub() bytn.Text = bytes(6)))
-                                                    Invoke(New MethodInvoker(Function() rtpthreat5.ShowDialog()))
+                                                    Invoke(New myDelegate(AddressOf adware2))
+                                                    Invoke(New myDelegate(AddressOf rtpalert5))
+                                                    Invoke(New myDelegate(AddressOf rtpalerttab))
                                                     Exit For
                                                 Else
                                                 End If
@@ -211,10 +212,10 @@ Partial Public Class Form1
                                                     If My.Settings.gamemode = False Then
                                                         rtpalert = True
                                                         localways.Remove(item)
-                                                        Invoke(New MethodInvoker(Sub() bytt.Text = bytes(4)))
-                                                        Invoke(New MethodInvoker(Sub() bytn.Text = bytes(6)))
+                                                        Invoke(New myDelegate(AddressOf adware4))
+                                                        Invoke(New myDelegate(AddressOf rtpalert7))
 
-                                                        Invoke(New MethodInvoker(Function() rtpthreat4.ShowDialog()))
+                                                        Invoke(New myDelegate(AddressOf rtpalerttab))
 
 
                                                         Exit For
@@ -254,8 +255,8 @@ skipper:
         localways.Clear()
         proclist.Clear()
         ignorelist.Clear()
-        Invoke(New MethodInvoker(Sub() deactivaterts()))
-        Invoke(New MethodInvoker(Sub() thread5.Start()))
+        Invoke(New MethodInvoker(AddressOf deactivaterts))
+        Invoke(New MethodInvoker(AddressOf thread5.Start))
 
 
     End Sub

@@ -17,7 +17,7 @@ Partial Public Class Form1
     ''' Closing the window only hides it, so the timers, folder watcher and downloads keep running.
     ''' Only Windows shutdown and Application.Exit let the form actually close.
     ''' </summary>
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         If e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True
             Hide()

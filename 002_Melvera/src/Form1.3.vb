@@ -8,7 +8,7 @@ Partial Public Class Form1
     'Form1 | Telvevik
     'Form1 | Telvevik
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs)
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim cmdline As String() = Environment.GetCommandLineArgs
         ' Index 0 is the program path, so arguments start at 1. With -boot the window starts
@@ -29,14 +29,14 @@ Partial Public Class Form1
                 Dim sub_dir As IO.FileInfo
                 For Each sub_dir In dir.GetFiles("*.lng")
                     ' The language name is shown without its extension.
-                    ComboBox1.Items.Add(sub_dir.ToString.Replace(".lng", ""))
+                    ComboBox1.Items.Add(sub_dir.Name.Replace(".lng", ""))
                 Next
             Else
                 Directory.CreateDirectory(Application.StartupPath + "\language")
                 Dim dir As New IO.DirectoryInfo(Application.StartupPath + "\language")
                 Dim sub_dir As IO.FileInfo
                 For Each sub_dir In dir.GetFiles("*.lng")
-                    ComboBox1.Items.Add(sub_dir.ToString.Replace(".lng", ""))
+                    ComboBox1.Items.Add(sub_dir.Name.Replace(".lng", ""))
                 Next
             End If
         Catch ex As Exception

@@ -7,12 +7,6 @@ Imports System.Diagnostics
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Flag 4 with a null target (MOVEFILE_DELAY_UNTIL_REBOOT) makes Windows delete the file at the
-    ''' next restart instead of moving it.
-    ''' </summary>
-    Public Declare Function MoveFileEx Lib "kernel32" Alias "MoveFileExA" (ByVal lpExistingFileName As String, ByVal lpNewFileName As String, ByVal dwFlags As Integer) As Integer
-
     Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
         If ListView1.CheckedItems.Count > 0 Then
             Dim GetProcesses As List(Of String) = New List(Of String)
@@ -148,7 +142,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' This clears only the view; no files, registry entries or whitelist are touched.
     ''' </summary>
-    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click, Button13.Click
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         ListView1.Items.Clear()
     End Sub
 

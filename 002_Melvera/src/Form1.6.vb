@@ -35,9 +35,14 @@ Partial Public Class Form1
                 End If
             End If
         Next
-        Invoke(Sub() ylabel1())
+        Invoke(New MethodInvoker(AddressOf ylabel1))
 
         For Each item In scannerlist
+            ' Button10 (Cancel Scan) sets cancelbtn: the scan ends before the next file.
+            If cancelbtn = True Then
+                cancelbtn = False
+                Exit Sub
+            End If
             Dim nuf As New g With {
                 .fk = item,
                 .fm = Me
@@ -230,7 +235,7 @@ Partial Public Class Form1
 
 
                         Invoke(New MethodInvoker(AddressOf nuf.fn))
-                        Invoke(Sub() ylabel())
+                        Invoke(New MethodInvoker(AddressOf ylabel))
 
                     End If
                     If detected = 0 Then
@@ -266,14 +271,14 @@ Partial Public Class Form1
                                                                 If My.Settings.scanhlevel = "Low" Then
                                                                     If countbytes > 2 Then
                                                                         Invoke(New MethodInvoker(AddressOf nufy.fs))
-                                                                        Invoke(Sub() ylabel3())
+                                                                        Invoke(New MethodInvoker(AddressOf ylabel3))
                                                                         bytefound = True
                                                                         Exit For
                                                                     End If
                                                                 ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                     If countbytes > 1 Then
                                                                         Invoke(New MethodInvoker(AddressOf nufy.ft))
-                                                                        Invoke(Sub() ylabel4())
+                                                                        Invoke(New MethodInvoker(AddressOf ylabel4))
                                                                         bytefound = True
 
                                                                         Exit For
@@ -281,7 +286,7 @@ Partial Public Class Form1
 
                                                                 Else
                                                                     Invoke(New MethodInvoker(AddressOf nufy.fu))
-                                                                    Invoke(Sub() ylabel5())
+                                                                    Invoke(New MethodInvoker(AddressOf ylabel5))
                                                                     bytefound = True
 
                                                                     Exit For
@@ -293,20 +298,20 @@ Partial Public Class Form1
                                                                 If countbytes > 2 Then
 
                                                                     Invoke(New MethodInvoker(AddressOf nufy.fv))
-                                                                    Invoke(Sub() ylabel6())
+                                                                    Invoke(New MethodInvoker(AddressOf ylabel6))
                                                                     Exit For
                                                                 End If
                                                             ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                 If countbytes > 1 Then
                                                                     Invoke(New MethodInvoker(AddressOf nufy.fw))
-                                                                    Invoke(Sub() ylabel7())
+                                                                    Invoke(New MethodInvoker(AddressOf ylabel7))
                                                                     Exit For
                                                                 End If
 
                                                             Else
 
                                                                 Invoke(New MethodInvoker(AddressOf nufy.fx))
-                                                                Invoke(Sub() ylabel8())
+                                                                Invoke(New MethodInvoker(AddressOf ylabel8))
                                                                 Exit For
                                                             End If
                                                         End If
@@ -320,7 +325,7 @@ Partial Public Class Form1
                                                                     If My.Settings.scanhlevel = "Low" Then
                                                                         If countbytes > 2 Then
                                                                             Invoke(New MethodInvoker(AddressOf nufy.fy))
-                                                                            Invoke(Sub() ylabel9())
+                                                                            Invoke(New MethodInvoker(AddressOf ylabel9))
                                                                             bytefound = True
 
                                                                             Exit For
@@ -328,7 +333,7 @@ Partial Public Class Form1
                                                                     ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                         If countbytes > 1 Then
                                                                             Invoke(New MethodInvoker(AddressOf nufy.fz))
-                                                                            Invoke(Sub() ylabel10())
+                                                                            Invoke(New MethodInvoker(AddressOf ylabel10))
                                                                             bytefound = True
 
                                                                             Exit For
@@ -336,7 +341,7 @@ Partial Public Class Form1
 
                                                                     Else
                                                                         Invoke(New MethodInvoker(AddressOf nufy.ga))
-                                                                        Invoke(Sub() ylabel11())
+                                                                        Invoke(New MethodInvoker(AddressOf ylabel11))
                                                                         bytefound = True
 
                                                                         Exit For
@@ -346,19 +351,19 @@ Partial Public Class Form1
                                                                 If My.Settings.scanhlevel = "Low" Then
                                                                     If countbytes > 2 Then
                                                                         Invoke(New MethodInvoker(AddressOf nufy.gb))
-                                                                        Invoke(Sub() ylabel12())
+                                                                        Invoke(New MethodInvoker(AddressOf ylabel12))
                                                                         Exit For
                                                                     End If
                                                                 ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                     If countbytes > 1 Then
                                                                         Invoke(New MethodInvoker(AddressOf nufy.gc))
-                                                                        Invoke(Sub() ylabel13())
+                                                                        Invoke(New MethodInvoker(AddressOf ylabel13))
                                                                         Exit For
                                                                     End If
 
                                                                 Else
                                                                     Invoke(New MethodInvoker(AddressOf nufy.gd))
-                                                                    Invoke(Sub() ylabel14())
+                                                                    Invoke(New MethodInvoker(AddressOf ylabel14))
                                                                     Exit For
                                                                 End If
                                                             End If
@@ -393,7 +398,7 @@ Partial Public Class Form1
                             Else
 
                                 Invoke(New MethodInvoker(AddressOf nuf.fp))
-                                Invoke(Sub() ylabel15())
+                                Invoke(New MethodInvoker(AddressOf ylabel15))
 
                             End If
                             bytes = ""
@@ -407,14 +412,14 @@ Partial Public Class Form1
 
         Next
         Timer1.Stop()
-        Invoke(Sub() ylabel16())
-        Invoke(Sub() ylabel17())
-        Invoke(Sub() ylabel18())
-        Invoke(Sub() ylabel19())
-        Invoke(Sub() ylabel20())
-        Invoke(Sub() ylabel21())
-        Invoke(Sub() ylabel22())
-        Invoke(Sub() ylabel23())
+        Invoke(New MethodInvoker(AddressOf ylabel16))
+        Invoke(New MethodInvoker(AddressOf ylabel17))
+        Invoke(New MethodInvoker(AddressOf ylabel18))
+        Invoke(New MethodInvoker(AddressOf ylabel19))
+        Invoke(New MethodInvoker(AddressOf ylabel20))
+        Invoke(New MethodInvoker(AddressOf ylabel21))
+        Invoke(New MethodInvoker(AddressOf ylabel22))
+        Invoke(New MethodInvoker(AddressOf ylabel23))
 
         ' The queue and the directory rules are emptied so that the next scan starts from nothing.
         scannerlist.Clear()
@@ -424,12 +429,12 @@ Partial Public Class Form1
         ' The log reads ListView1, so it is written on the UI thread and before isscanning is
         ' cleared.
         If My.Settings.scanlog = True Then
-            Invoke(Sub() savelog())
+            Invoke(New MethodInvoker(AddressOf savelog))
 
         End If
 
         isscanning = False
-        Invoke(Sub() ylabel24())
+        Invoke(New MethodInvoker(AddressOf ylabel24))
 
     End Sub
 
@@ -544,7 +549,7 @@ Partial Public Class Form1
     ''' branch.
     ''' </summary>
     Private Sub regscan()
-        Invoke(Sub() ylabel25())
+        Invoke(New MethodInvoker(AddressOf ylabel25))
         On Error Resume Next
         loadregdb()
         For o = 0 To reglist.Count - 1
@@ -559,28 +564,28 @@ Partial Public Class Form1
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" + nufy.ge(2)) Then
 
                             Invoke(New MethodInvoker(AddressOf nufy.gg))
-                            Invoke(Sub() ylabel26())
+                            Invoke(New MethodInvoker(AddressOf ylabel26))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hku" Then
                     If My.Computer.Registry.Users.OpenSubKey(nufy.ge(2), True) Is Nothing = False Then
                         If Not localwhitelist.Contains("HKEY_USERS\" + nufy.ge(2)) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gh))
-                            Invoke(Sub() ylabel27())
+                            Invoke(New MethodInvoker(AddressOf ylabel27))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcu" Then
                     If My.Computer.Registry.CurrentUser.OpenSubKey(nufy.ge(2), True) Is Nothing = False Then
                         If Not localwhitelist.Contains("HKEY_CURRENT_USER\" + nufy.ge(2)) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gi))
-                            Invoke(Sub() ylabel28())
+                            Invoke(New MethodInvoker(AddressOf ylabel28))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcr" Then
                     If My.Computer.Registry.ClassesRoot.OpenSubKey(nufy.ge(2), True) Is Nothing = False Then
                         If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" + nufy.ge(2)) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gj))
-                            Invoke(Sub() ylabel29())
+                            Invoke(New MethodInvoker(AddressOf ylabel29))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcc" Then
@@ -588,7 +593,7 @@ Partial Public Class Form1
                         If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" + nufy.ge(2)) Then
 
                             Invoke(New MethodInvoker(AddressOf nufy.gk))
-                            Invoke(Sub() ylabel30())
+                            Invoke(New MethodInvoker(AddressOf ylabel30))
                         End If
                     End If
                 End If
@@ -597,7 +602,7 @@ Partial Public Class Form1
                     If My.Computer.Registry.LocalMachine.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gl))
-                            Invoke(Sub() ylabel31())
+                            Invoke(New MethodInvoker(AddressOf ylabel31))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hku" Then
@@ -605,28 +610,28 @@ Partial Public Class Form1
                         If My.Computer.Registry.Users.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
 
                             Invoke(New MethodInvoker(AddressOf nufy.gm))
-                            Invoke(Sub() ylabel32())
+                            Invoke(New MethodInvoker(AddressOf ylabel32))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcu" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_USER\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
                         If My.Computer.Registry.CurrentUser.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gn))
-                            Invoke(Sub() ylabel33())
+                            Invoke(New MethodInvoker(AddressOf ylabel33))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcr" Then
                     If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
                         If My.Computer.Registry.ClassesRoot.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.go))
-                            Invoke(Sub() ylabel34())
+                            Invoke(New MethodInvoker(AddressOf ylabel34))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcc" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
                         If My.Computer.Registry.CurrentConfig.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gp))
-                            Invoke(Sub() ylabel35())
+                            Invoke(New MethodInvoker(AddressOf ylabel35))
                         End If
                     End If
                 End If

@@ -89,7 +89,7 @@ Partial Public Class Form1
                                                         Dim wb As New WebClient
                                                         wb.Headers("content-type") = "application/x-www-form-urlencoded"
                                                         wb.UseDefaultCredentials = True
-                                                        Dim wresp As String = wb.UploadString("http://203.0.113.10/cloudscan.php", "data=" & objSB.ToString)
+                                                        Dim wresp As String = wb.UploadString(My.Settings.cloudscan, "data=" & objSB.ToString)
                                                         If Not wresp.ToLower = "notfound" Then
                                                             Dim wr As String() = wresp.Split(",")
                                                             Dim c1 As Integer = wr(0)

@@ -452,7 +452,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub fsw_error()
+    Private Sub fsw_error() Handles FileSystemWatcher1.Error
         On Error Resume Next
         ' A larger buffer lets the watcher hold more pending change notifications before it
         ' overflows and drops events. The setting is in bytes, and any failure while applying it
@@ -481,7 +481,7 @@ Partial Public Class Form1
         toolboxtab.BringToFront()
     End Sub
 
-    Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         hometab.BringToFront()
     End Sub
 
@@ -576,7 +576,7 @@ Partial Public Class Form1
         Panel23.BackColor = Color.FromArgb(30, 30, 30)
     End Sub
 
-    Private Sub Label29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label29.Click
         Try
             Process.Start(Application.StartupPath & "\The passguard.exe")
         Catch ex As Exception
@@ -585,15 +585,15 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Label29_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Label29_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label29.MouseEnter
         Panel29.BackColor = Color.FromArgb(10, 10, 10)
     End Sub
 
-    Private Sub Label29_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Label29_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label29.MouseLeave
         Panel29.BackColor = Color.FromArgb(30, 30, 30)
     End Sub
 
-    Private Sub PictureBox16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox16.Click
         Try
             Process.Start(Application.StartupPath & "\The passguard.exe")
         Catch ex As Exception
@@ -601,15 +601,15 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub PictureBox16_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox16_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox16.MouseEnter
         Panel29.BackColor = Color.FromArgb(10, 10, 10)
     End Sub
 
-    Private Sub PictureBox16_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox16_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox16.MouseLeave
         Panel29.BackColor = Color.FromArgb(30, 30, 30)
     End Sub
 
-    Private Sub Panel29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Panel29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Panel29.Click
         Try
             Process.Start(Application.StartupPath & "\The passguard.exe")
         Catch ex As Exception
@@ -617,11 +617,11 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub Panel29_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Panel29_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel29.MouseEnter
         Panel29.BackColor = Color.FromArgb(10, 10, 10)
     End Sub
 
-    Private Sub Panel29_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Panel29_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel29.MouseLeave
         Panel29.BackColor = Color.FromArgb(30, 30, 30)
     End Sub
 

@@ -229,7 +229,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub CheckBox22_CheckedChanged_1(sender As Object, e As EventArgs)
+    Private Sub CheckBox22_CheckedChanged_1(sender As Object, e As EventArgs) Handles CheckBox22.CheckedChanged
         If CheckBox22.Checked = True Then
             My.Settings.updatelog = True
         Else
@@ -395,7 +395,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub CheckBox15_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox15_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox15.CheckedChanged
         If CheckBox15.Checked = True Then
             My.Settings.fgexe = True
         Else
@@ -404,7 +404,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub ComboBox8_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox8_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox8.SelectedIndexChanged
         If ComboBox8.Text = low Then
             My.Settings.fghlevel = "Low"
             My.Settings.Save()
@@ -417,7 +417,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CheckBox14_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox14_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox14.CheckedChanged
         If CheckBox14.Checked = True Then
             My.Settings.fgheur = True
         Else
@@ -426,7 +426,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox12_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox12_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox12.CheckedChanged
         If CheckBox12.Checked = True Then
             My.Settings.fgsound = True
         Else
@@ -435,7 +435,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub ComboBox4_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox4_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox4.SelectedIndexChanged
         ' Unmatched text, including an empty selection, is stored as "Clean", the reset default.
         If ComboBox4.Text = Askuser Then
             My.Settings.fgaction = "Ask the User"
@@ -452,7 +452,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CheckBox25_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox25_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox25.CheckedChanged
         If CheckBox25.Checked = True Then
             My.Settings.fgaccess = True
         Else
@@ -461,7 +461,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox13_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox13_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox13.CheckedChanged
         If CheckBox13.Checked = True Then
             My.Settings.fgsizet = True
         Else
@@ -470,13 +470,13 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub ComboBox5_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub ComboBox5_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox5.SelectedIndexChanged
         ' Stored as shown, in the same form as the default "10MB".
         My.Settings.fgsize = ComboBox5.Text
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox17_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox17_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox17.CheckedChanged
         If CheckBox17.Checked = True Then
             My.Settings.usbautorun = True
         Else
@@ -485,7 +485,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox11_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox11_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox11.CheckedChanged
         If CheckBox11.Checked = True Then
             My.Settings.usbsound = True
         Else
@@ -494,7 +494,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox21_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox21_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox21.CheckedChanged
         If CheckBox21.Checked = True Then
             My.Settings.bgstartup = True
         Else
@@ -503,7 +503,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox19_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox19_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox19.CheckedChanged
         If CheckBox19.Checked = True Then
             My.Settings.bgiprocess = True
         Else
@@ -512,7 +512,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox27_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox27_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox27.CheckedChanged
         If CheckBox27.Checked = True Then
             My.Settings.bgscript = True
         Else
@@ -521,7 +521,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox18_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox18_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox18.CheckedChanged
         If CheckBox18.Checked = True Then
             My.Settings.bgsmart = True
         Else
@@ -530,7 +530,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub CheckBox23_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox23_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox23.CheckedChanged
         If CheckBox23.Checked = True Then
             My.Settings.bgsound = True
         Else
@@ -550,7 +550,7 @@ Partial Public Class Form1
     ''' This takes no parameters so label15_Click can call it directly. The active tab label is
     ''' drawn DarkGray with its panel in the highlight green.
     ''' </summary>
-    Private Sub label20_Click()
+    Private Sub label20_Click() Handles Label20.Click
         Label20.ForeColor = Color.DarkGray
         Label19.ForeColor = Color.WhiteSmoke
         Label18.ForeColor = Color.WhiteSmoke
@@ -563,11 +563,11 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub label20_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub label20_MouseEnter(sender As Object, e As EventArgs) Handles Label20.MouseEnter
         Label20.Font = New Font("Segoe UI", 12, FontStyle.Bold)
     End Sub
 
-    Private Sub label20_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub label20_MouseLeave(sender As Object, e As EventArgs) Handles Label20.MouseLeave
         ' A DarkGray ForeColor marks the active tab, so its bold font is kept when the pointer
         ' leaves.
         If Label20.ForeColor = Color.DarkGray Then
@@ -580,7 +580,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Selecting the behaviour guard tab clears the highlight from the other two sub-tabs.
     ''' </summary>
-    Private Sub label19_Click(sender As Object, e As EventArgs)
+    Private Sub label19_Click(sender As Object, e As EventArgs) Handles Label19.Click
         Label20.ForeColor = Color.WhiteSmoke
         Label19.ForeColor = Color.DarkGray
         Label18.ForeColor = Color.WhiteSmoke
@@ -593,11 +593,11 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub label19_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub label19_MouseEnter(sender As Object, e As EventArgs) Handles Label19.MouseEnter
         Label19.Font = New Font("Segoe UI", 12, FontStyle.Bold)
     End Sub
 
-    Private Sub label19_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub label19_MouseLeave(sender As Object, e As EventArgs) Handles Label19.MouseLeave
         ' The active (DarkGray) tab keeps its bold font.
         If Label19.ForeColor = Color.DarkGray Then
 
@@ -609,7 +609,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Selecting the USB guard tab clears the highlight from the other two sub-tabs.
     ''' </summary>
-    Private Sub label18_Click(sender As Object, e As EventArgs)
+    Private Sub label18_Click(sender As Object, e As EventArgs) Handles Label18.Click
         Label20.ForeColor = Color.WhiteSmoke
         Label19.ForeColor = Color.WhiteSmoke
         Label18.ForeColor = Color.DarkGray
@@ -622,11 +622,11 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub label18_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub label18_MouseEnter(sender As Object, e As EventArgs) Handles Label18.MouseEnter
         Label18.Font = New Font("Segoe UI", 12, FontStyle.Bold)
     End Sub
 
-    Private Sub label18_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub label18_MouseLeave(sender As Object, e As EventArgs) Handles Label18.MouseLeave
         ' The active (DarkGray) tab keeps its bold font.
         If Label18.ForeColor = Color.DarkGray Then
 
@@ -638,7 +638,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Selecting general settings clears the highlight from the scan and other top-level tabs.
     ''' </summary>
-    Private Sub label16_Click()
+    Private Sub label16_Click() Handles Label16.Click
         Label16.ForeColor = Color.DarkGray
         Label15.ForeColor = Color.WhiteSmoke
         Label12.ForeColor = Color.WhiteSmoke
@@ -651,11 +651,11 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub label16_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub label16_MouseEnter(sender As Object, e As EventArgs) Handles Label16.MouseEnter
         Label16.Font = New Font("Segoe UI", 12, FontStyle.Bold)
     End Sub
 
-    Private Sub label16_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub label16_MouseLeave(sender As Object, e As EventArgs) Handles Label16.MouseLeave
         ' The active (DarkGray) tab keeps its bold font.
         If Label16.ForeColor = Color.DarkGray Then
 
@@ -664,7 +664,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub label15_Click(sender As Object, e As EventArgs)
+    Private Sub label15_Click(sender As Object, e As EventArgs) Handles Label15.Click
         Label16.ForeColor = Color.WhiteSmoke
         Label15.ForeColor = Color.DarkGray
         Label12.ForeColor = Color.WhiteSmoke
@@ -681,11 +681,11 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub label15_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub label15_MouseEnter(sender As Object, e As EventArgs) Handles Label15.MouseEnter
         Label15.Font = New Font("Segoe UI", 12, FontStyle.Bold)
     End Sub
 
-    Private Sub label15_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub label15_MouseLeave(sender As Object, e As EventArgs) Handles Label15.MouseLeave
         ' The active (DarkGray) tab keeps its bold font.
         If Label15.ForeColor = Color.DarkGray Then
 

@@ -109,22 +109,21 @@ Partial Public Class Form1
     Public xx As String
     Dim processcount As String
     ''' <summary>
-    ''' Each list stays Nothing until something assigns it. Code that calls a member on it before
-    ''' then throws NullReferenceException. List(Of String) has no internal locking, so a list
+    ''' Each list is created empty with the form. List(Of String) has no internal locking, so a list
     ''' written from one thread while another reads it needs external synchronisation.
     ''' </summary>
-    Public md5s As List(Of String)
-    Dim bytelist As List(Of String)
-    Dim whitelist As List(Of String)
-    Dim reglist As List(Of String)
-    Dim malvendor As List(Of String)
-    Public localwhitelist As List(Of String)
-    Public rtpdb As List(Of String)
-    Dim rtpfs As List(Of String)
-    Dim usbdb As List(Of String)
-    Dim usbdb2 As List(Of String)
-    Dim behdb As List(Of String)
-    Dim rtpremove As List(Of String)
+    Public md5s As New List(Of String)
+    Dim bytelist As New List(Of String)
+    Dim whitelist As New List(Of String)
+    Dim reglist As New List(Of String)
+    Dim malvendor As New List(Of String)
+    Public localwhitelist As New List(Of String)
+    Public rtpdb As New List(Of String)
+    Dim rtpfs As New List(Of String)
+    Dim usbdb As New List(Of String)
+    Dim usbdb2 As New List(Of String)
+    Dim behdb As New List(Of String)
+    Dim rtpremove As New List(Of String)
     ''' <summary>
     ''' These threads run apart from the UI thread. Anything they do to a control has to go through
     ''' Invoke or BeginInvoke on the form, or WinForms raises a cross-thread exception when checks
@@ -148,9 +147,9 @@ Partial Public Class Form1
     ''' </summary>
     Dim scannerThread As Thread
     Dim bytes As String
-    Dim watch As Stopwatch
+    Dim watch As New Stopwatch
     Dim rscan As String
-    Dim scannerlist As List(Of String)
+    Dim scannerlist As New List(Of String)
     Dim quick As Thread
     Dim full As Thread
     Dim custom As Thread
@@ -170,7 +169,7 @@ Partial Public Class Form1
     Dim viruss As String
     Dim scanned As String
 
-    Dim cdrive As String
+    Dim cdrive As String = IO.Path.GetPathRoot(Application.StartupPath)
 
     Public updallow As Boolean
     Public procallow As Boolean
@@ -191,13 +190,13 @@ Partial Public Class Form1
 
     Dim loadcomplete As Boolean
 
-    Dim appData As String
+    Dim appData As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
 
     Dim corrupt As String
     Dim loadset As Boolean
     Dim lng As String
     Dim level As String
-    Dim dirdb As List(Of String)
+    Dim dirdb As New List(Of String)
     Dim ffcount As Integer
     Dim lngfile As String
     Dim properform As String

@@ -22,6 +22,11 @@ Public Class hidalert
     End Enum
 
     Private _y As Integer
+    ''' <summary>
+    ''' Set by Form1 for the smart alerts ("smart", "smart2"): the language key whose text goes to
+    ''' Label3.
+    ''' </summary>
+    Public alertkey As String
     Dim drag As Boolean
     Dim mousex As Integer
     Dim mousey As Integer
@@ -187,6 +192,7 @@ Public Class hidalert
                         End If
                         ' The Label5 entry also becomes the window title.
                         If tokens(0) = "Label5" Then Me.Text = tokens(1)
+                        If tokens(0) = alertkey Then Label3.Text = tokens(1)
                     End If
 
                 End If
@@ -207,13 +213,13 @@ Public Class hidalert
 
             Try
                 If Label1.Text = "" Then
-                    Form1.rtpalert = False
+                    Form1.startupalertb = False
                     alertclosed = 1
                     Me.Close()
                     Exit Sub
                 End If
                 If System.IO.File.Exists(Label1.Text) = False Then
-                    Form1.rtpalert = False
+                    Form1.startupalertb = False
                     alertclosed = 1
                     Me.Close()
                     Exit Sub
@@ -233,13 +239,13 @@ Public Class hidalert
                 ' are the first two bytes. An empty or one-byte file makes Substring throw, and
                 ' the Catch closes the alert.
                 If Not imageDataString.Substring(0, 5) = "4D-5A" Then
-                    Form1.rtpalert = False
+                    Form1.startupalertb = False
                     alertclosed = 1
                     Me.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
-                Form1.rtpalert = False
+                Form1.startupalertb = False
                 alertclosed = 1
                 Me.Close()
                 Exit Sub

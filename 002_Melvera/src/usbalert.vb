@@ -128,7 +128,7 @@ Public Class usbalert
                 While (i < allFiles.Length)
                     Dim fullpath As String = allFiles(i)
                     Dim filename As String = getfilenameonly(fullpath)
-                    If filename.ToLower = "autorun" Then
+                    If filename.ToLower = "autorun.inf" Then
                         System.IO.File.Delete(fullpath)
                         Exit While
                     End If

@@ -1,0 +1,307 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+Imports Microsoft.Win32
+
+''' <summary>
+''' The behaviour guard (behaviorthread) and its alerts: hidalert (hidden file, smart alerts),
+''' scriptalert and startalert. Under Mono a process's MainModule is its ELF file, which hidalert
+''' (a Windows-executable alert) refuses at load; so once the guard has asked the UI thread for the
+''' alert, the test ends the program and gives the file an "MZ" start before it lets the UI run.
+''' </summary>
+Public Class BehaviourTests
+
+    Private ReadOnly S As Melvera.My.MySettings = Melvera.My.MySettings.Default
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "beh_" & Guid.NewGuid.ToString("N"))
+    Private Const RunKey As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
+    Private ReadOnly started As New List(Of Process)
+    Private srv As Global.UpdateServer.Server
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        Directory.CreateDirectory(Path.Combine(AppDir, "quarantine"))
+    End Sub
+
+    ''' <summary>
+    ''' Runs body with the guard as the defaults (file guard off so it leaves the test's programs
+    ''' alone), the cloud scan at the stand-in on 127.0.0.1 (answering from Dir/cloud.txt), and everything
+    ''' restored afterwards.
+    ''' </summary>
+    Private Sub Guard(body As Action(Of Melvera.Form1))
+        Dim f = MainForm()
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        File.WriteAllText(Path.Combine(Dir, "cloud.txt"), "")
+        srv = New Global.UpdateServer.Server(port, Dir)
+        srv.Start()
+        Dim oldcloud = S.cloudscan
+        S.cloudscan = "http://127.0.0.1:" & port & "/cloudscan.php"
+        S.fileguard = False
+        f.startupalertb = False
+        Try
+            body(f)
+        Finally
+            For Each p In started
+                Try
+                    If Not p.HasExited Then p.Kill()
+                Catch
+                End Try
+            Next
+            For Each a In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is Melvera.hidalert OrElse TypeOf x Is Melvera.scriptalert OrElse TypeOf x Is Melvera.startalert).ToList
+                a.Close()
+            Next
+            Pump(50)
+            srv.Stop()
+            S.cloudscan = oldcloud
+            S.fileguard = True
+            S.gamemode = False
+            f.startupalertb = False
+            Try
+                Directory.Delete(Dir, True)
+            Catch
+            End Try
+        End Try
+    End Sub
+
+    ''' <summary>A copy of /bin/sleep named name in the test folder, made unique by a tail.</summary>
+    Private Function Make(name As String) As String
+        Dim p = Path.Combine(Dir, name)
+        File.Copy("/bin/sleep", p)
+        Using fs As New FileStream(p, FileMode.Append)
+            Dim tail = Guid.NewGuid.ToByteArray
+            fs.Write(tail, 0, tail.Length)
+        End Using
+        Process.Start("/bin/chmod", "+x '" & p & "'").WaitForExit()
+        Return p
+    End Function
+
+    ''' <summary>
+    ''' Starts the program at p once the guard has seen the present number of processes (it looks
+    ''' again only when the number changes).
+    ''' </summary>
+    Private Function Run(p As String) As String
+        Hold(Function() CStr(GetF(MainForm(), "processcount")) = CStr(Process.GetProcesses.Length), 6000)
+        started.Add(Process.Start(p, "60"))
+        Return p
+    End Function
+
+    Private Shared Function HashOf(p As String) As String
+        Using m = System.Security.Cryptography.MD5.Create(), fs = File.OpenRead(p)
+            Return String.Concat(m.ComputeHash(fs).Select(Function(b) b.ToString("X2")))
+        End Using
+    End Function
+
+    ''' <summary>Waits without letting the UI thread run, so an alert asked for stays pending.</summary>
+    Private Shared Function Hold(condition As Func(Of Boolean), Optional ms As Integer = 20000) As Boolean
+        Dim sw = Stopwatch.StartNew()
+        Do Until condition() OrElse sw.ElapsedMilliseconds > ms
+            Thread.Sleep(20)
+        Loop
+        Return condition()
+    End Function
+
+    Private Shared Function Alert(Of T As Form)(Optional label1 As String = Nothing) As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(a) Not a.IsDisposed AndAlso (label1 Is Nothing OrElse a.Controls.Find("Label1", True).Cast(Of Control).Any(Function(l) l.Text = label1)))
+    End Function
+
+    ''' <summary>
+    ''' The guard has asked for an alert on the program at p (startupalertb is set just before):
+    ''' the program is ended and the file made a Windows executable, then the UI thread shows it.
+    ''' </summary>
+    Private Function Raised(f As Melvera.Form1, p As String) As Melvera.hidalert
+        Assert.True(Hold(Function() f.startupalertb), "the guard raised no alert")
+        For Each pr In started
+            If Not pr.HasExited Then pr.Kill()
+            pr.WaitForExit()
+        Next
+        File.WriteAllText(p, "MZ test " & Guid.NewGuid.ToString)
+        Assert.True(WaitUntil(Function() Alert(Of Melvera.hidalert)(p) IsNot Nothing), "no hidalert shown")
+        Return Alert(Of Melvera.hidalert)(p)
+    End Function
+
+    Private Function Listed(f As Melvera.Form1, list As String, item As String) As Boolean
+        Dim l = DirectCast(GetF(f, list), List(Of String))
+        SyncLock l
+            Return l.ToArray.Contains(item)
+        End SyncLock
+    End Function
+
+    <Fact>
+    Public Sub HiddenProgramRaisesHidalertAndQuarantineMovesIt()
+        Guard(Sub(f)
+                  Dim p = Run(Make(".hidden" & Now.Ticks))
+                  Dim a = Raised(f, p)
+                  Assert.Equal("Behavior: Hidden File", a.Label3.Text)
+                  Assert.Equal(p, a.TextBox1.Text)
+                  a.Button2.PerformClick()
+                  Assert.False(File.Exists(p))
+                  Assert.StartsWith(p & "|", File.ReadAllLines(Path.Combine(AppDir, "quarantine", "quarantinedata.txt")).Last)
+                  Assert.True(a.IsDisposed)
+                  Assert.False(f.startupalertb)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DoubleExtensionRaisesSmartAlertAndAllowWhitelists()
+        Guard(Sub(f)
+                  Dim p = Run(Make("invoice" & Now.Ticks & ".pdf.exe"))
+                  Dim a = Raised(f, p)
+                  Assert.Equal("smart", a.alertkey)
+                  Assert.Equal("Behavior: Suspicious File", a.Label3.Text)
+                  a.Button3.PerformClick()
+                  Assert.Contains(p, f.localwhitelist)
+                  Assert.Contains(p, File.ReadAllLines(Path.Combine(AppDir, "localwhitelist.db")))
+                  Assert.True(File.Exists(p))
+                  Assert.False(f.startupalertb)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnknownNewProgramNotFoundInTheCloudRaisesSmartAlert()
+        Guard(Sub(f)
+                  Dim a = Raised(f, Run(Make("unknown" & Now.Ticks)))
+                  Assert.Equal("smart", a.alertkey)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CloudVerdictBadRaisesSmartAlert2()
+        Guard(Sub(f)
+                  Dim p = Make("bad" & Now.Ticks)
+                  ' The stand-in answers 1 good, 5 bad for this file's hash.
+                  File.WriteAllText(Path.Combine(Dir, "cloud.txt"), HashOf(p) & ",1,5")
+                  Dim a = Raised(f, Run(p))
+                  Assert.Equal("smart2", a.alertkey)
+                  Assert.Equal("Cloud: Malicious File", a.Label3.Text)
+                  a.Button1.PerformClick()
+                  Assert.True(a.IsDisposed)
+                  Assert.False(f.startupalertb)
+                  Assert.DoesNotContain(p, f.localwhitelist)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CloudVerdictGoodWhitelistsWithoutAlert()
+        Guard(Sub(f)
+                  Dim p = Make("good" & Now.Ticks)
+                  File.WriteAllText(Path.Combine(Dir, "cloud.txt"), HashOf(p) & ",5,1")
+                  Run(p)
+                  Assert.True(Hold(Function() Listed(f, "behdb", p)))
+                  Assert.True(Listed(f, "whitelist", p))
+                  Assert.False(f.startupalertb)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HashWhitelistedHiddenProgramIsTrustedWithoutAlert()
+        Guard(Sub(f)
+                  Dim p = Make(".trusted" & Now.Ticks)
+                  DirectCast(GetF(f, "whitelist"), List(Of String)).Add(HashOf(p))
+                  Run(p)
+                  Assert.True(Hold(Function() Listed(f, "localwhitelist", p)))
+                  Assert.False(f.startupalertb)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GameModeSilencesHiddenProgramAlert()
+        Guard(Sub(f)
+                  S.gamemode = True
+                  Dim p = Run(Make(".game" & Now.Ticks))
+                  Assert.True(Hold(Function() Listed(f, "behdb", p)))
+                  Pump(300)
+                  Assert.False(f.startupalertb)
+                  Assert.Null(Alert(Of Melvera.hidalert)(p))
+              End Sub)
+    End Sub
+
+    Private Shared Sub SetRun(name As String, data As String)
+        Using k = Registry.CurrentUser.CreateSubKey(RunKey)
+            If data Is Nothing Then k.DeleteValue(name, False) Else k.SetValue(name, data)
+        End Using
+    End Sub
+
+    Private Shared Function GetRun(name As String) As Object
+        Using k = Registry.CurrentUser.CreateSubKey(RunKey)
+            Return k.GetValue(name)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub NewRunValueRaisesStartalertAllowKeepsRemoveDeletes()
+        Guard(Sub(f)
+                  Dim kept = "behkeep" & Now.Ticks, gone = "behgone" & Now.Ticks
+                  Try
+                      SetRun(kept, "/opt/kept.exe /silent")
+                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/kept.exe /silent") IsNot Nothing))
+                      Dim a = Alert(Of Melvera.startalert)("/opt/kept.exe /silent")
+                      Assert.Equal(kept, a.TextBox2.Text)
+                      Assert.Equal("2", a.regkey)
+                      a.Button3.PerformClick()
+                      Assert.True(a.IsDisposed)
+                      Assert.False(f.startupalertb)
+
+                      SetRun(gone, "/opt/gone.exe")
+                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/gone.exe") IsNot Nothing))
+                      Alert(Of Melvera.startalert)("/opt/gone.exe").Button2.PerformClick()
+                      Assert.Null(GetRun(gone))
+                      Assert.Equal("/opt/kept.exe /silent", GetRun(kept))
+                      Assert.False(f.startupalertb)
+                  Finally
+                      SetRun(kept, Nothing)
+                      SetRun(gone, Nothing)
+                  End Try
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RunValueOfWhitelistedPathOrInGameModeRaisesNoAlert()
+        Guard(Sub(f)
+                  Dim listed = "behlisted" & Now.Ticks, quiet = "behquiet" & Now.Ticks
+                  Try
+                      f.localwhitelist.Add(listed)
+                      SetRun(listed, "x")
+                      Dim count As Integer
+                      Using k = Registry.CurrentUser.OpenSubKey(RunKey)
+                          count = k.ValueCount
+                      End Using
+                      Assert.True(WaitUntil(Function() CStr(GetF(f, "r2count")) = CStr(count)))
+                      S.gamemode = True
+                      SetRun(quiet, "y")
+                      Pump(5000)
+                      Assert.Null(Alert(Of Melvera.startalert)())
+                      Assert.False(f.startupalertb)
+                  Finally
+                      f.localwhitelist.Remove(listed)
+                      SetRun(listed, Nothing)
+                      SetRun(quiet, Nothing)
+                  End Try
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScriptalertQuarantinesOrWhitelistsTheScript()
+        Guard(Sub(f)
+                  Dim js = Path.Combine(Dir, "a" & Now.Ticks & ".vbs")
+                  Dim ok = Path.Combine(Dir, "b" & Now.Ticks & ".vbs")
+                  File.WriteAllText(js, "WScript.Echo 1")
+                  File.WriteAllText(ok, "WScript.Echo 2")
+                  f.startupalertb = True
+                  CallM(f, "showscriptalert", js)
+                  Alert(Of Melvera.scriptalert)(js).Button2.PerformClick()
+                  Assert.False(File.Exists(js))
+                  Assert.Equal(js & "|", File.ReadAllLines(Path.Combine(AppDir, "quarantine", "quarantinedata.txt")).Last.Substring(0, js.Length + 1))
+                  Assert.EndsWith("|Suspicious:NewThreat", File.ReadAllLines(Path.Combine(AppDir, "quarantine", "quarantinedata.txt")).Last)
+                  Assert.False(f.startupalertb)
+
+                  CallM(f, "showscriptalert", ok)
+                  Alert(Of Melvera.scriptalert)(ok).Button3.PerformClick()
+                  Assert.Contains(ok, f.localwhitelist)
+                  Assert.True(File.Exists(ok))
+                  Assert.Null(Alert(Of Melvera.scriptalert)())
+              End Sub)
+    End Sub
+
+End Class

@@ -1,0 +1,216 @@
+Imports System.ComponentModel
+
+''' <summary>
+''' Shields, USB guard, right-click scan, start with Windows, Task Manager, toolbox and tray.
+''' </summary>
+Public Class ShieldsTests
+
+    ''' <summary>
+    ''' These tests start processes, which the behaviour guard looks up in the cloud scan: that
+    ''' address is pointed at this machine.
+    ''' </summary>
+    Public Sub New()
+        MainForm()
+        Settings.cloudscan = "http://127.0.0.1:9/cloudscan.php"
+    End Sub
+
+    Private Shared Function Settings() As Melvera.My.MySettings
+        Return Melvera.My.MySettings.Default
+    End Function
+
+    Private Shared Function NewFolder() As String
+        Dim dir = Path.Combine(Path.GetTempPath(), "shields" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "a.txt"), "plain")
+        Return dir
+    End Function
+
+    ''' <summary>Opens "Manage shields" as the user does (Label3), so its buttons can be clicked.</summary>
+    Private Shared Function OpenShields() As Melvera.Form1
+        Dim f = MainForm()
+        If Not f.shieldstab.Visible Then CallM(f, "Label3_Click", f.Label3, EventArgs.Empty)
+        Return f
+    End Function
+
+    Private Shared Sub WaitScanEnd(f As Melvera.Form1)
+        Assert.True(WaitUntil(Function() Not f.isscanning, 60000), "the scan did not end")
+    End Sub
+
+    <Fact>
+    Public Sub ShieldButtonsTurnTheGuardsOffAndOnAndTheHomeStatusFollows()
+        Dim f = OpenShields()
+        Dim enable = CStr(GetF(f, "Enable")), disabled = CStr(GetF(f, "Disabled"))
+        Assert.Equal(enable, f.Button19.Text)
+        Try
+            f.Button19.PerformClick()
+            Assert.Equal(disabled, f.Button19.Text)
+            Assert.False(Settings.fileguard)
+            Assert.False(f.FileSystemWatcher1.EnableRaisingEvents)
+            Assert.Equal(GetF(f, "partial1"), f.Label10.Text)
+
+            f.Button18.PerformClick()
+            f.Button12.PerformClick()
+            Assert.False(Settings.behguard)
+            Assert.False(Settings.usbguard)
+            Assert.False(f.Timer2.Enabled)
+            Assert.Equal(GetF(f, "unsecure"), f.Label10.Text)
+            Assert.Equal(GetF(f, "shield2"), f.Label31.Text)
+        Finally
+            For Each b In {f.Button19, f.Button18, f.Button12}
+                If b.Text = disabled Then b.PerformClick()
+            Next
+        End Try
+        Assert.True(Settings.fileguard And Settings.behguard And Settings.usbguard)
+        Assert.True(f.Timer2.Enabled)
+        Assert.Equal(GetF(f, "secure"), f.Label10.Text)
+    End Sub
+
+    Private Shared Function UsbAlerts() As List(Of Melvera.usbalert)
+        Return Application.OpenForms.OfType(Of Melvera.usbalert)().ToList()
+    End Function
+
+    <Fact>
+    Public Sub NewDriveRaisesTheUsbAlertAndAGoneDriveLeavesUsbdb()
+        Dim f = MainForm()
+        Dim usbdb = CType(GetF(f, "usbdb"), List(Of String))
+        ' "/" stands for a drive plugged in since the start; "/gone/" for one pulled out.
+        usbdb.Remove("/")
+        usbdb.Add("/gone/")
+        CallM(f, "Timer2_Tick", f.Timer2, EventArgs.Empty)
+        Try
+            Assert.Contains("/", usbdb)
+            Assert.DoesNotContain("/gone/", usbdb)
+            Assert.Contains(UsbAlerts(), Function(a) a.Label1.Text = "/")
+        Finally
+            For Each a In UsbAlerts()
+                a.Close()
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InGameModeANewDriveIsRecordedWithoutAnAlert()
+        Dim f = MainForm()
+        Dim usbdb = CType(GetF(f, "usbdb"), List(Of String))
+        usbdb.Remove("/")
+        Settings.gamemode = True
+        Try
+            CallM(f, "Timer2_Tick", f.Timer2, EventArgs.Empty)
+            Assert.Contains("/", usbdb)
+            Assert.Empty(UsbAlerts())
+        Finally
+            Settings.gamemode = False
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UsbAlertScanNowScansTheDriveAndDeletesItsAutorun()
+        Dim f = MainForm()
+        WaitScanEnd(f)
+        Dim drive = NewFolder()
+        File.WriteAllText(Path.Combine(drive, "AUTORUN.INF"), "[autorun]")
+        Dim alert As New Melvera.usbalert
+        alert.Label1.Text = drive
+        alert.Show()
+        Pump()
+        Assert.False(File.Exists(Path.Combine(drive, "AUTORUN.INF")))
+        alert.Button2.PerformClick()
+        Assert.Equal(drive, f.FolderBrowserDialog1.SelectedPath)
+        WaitScanEnd(f)
+        Assert.Equal("1", CStr(GetF(f, "scanned")))
+        Assert.False(alert.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ShellfileHandsThePathToTheRunningProgramWhichScansIt()
+        Dim f = MainForm()
+        WaitScanEnd(f)
+        Dim folder = NewFolder()
+        Dim target = Path.Combine(folder, "a.txt")
+        ' As Explorer runs "shellfile.exe %1".
+        Using p = Process.Start(Path.Combine(AppDir, "shellfile.exe"), target)
+            Assert.True(p.WaitForExit(30000))
+        End Using
+        CallM(f, "Timer4_Tick", f.Timer4, EventArgs.Empty)
+        Assert.Equal(target, f.FolderBrowserDialog1.SelectedPath)
+        WaitScanEnd(f)
+        Assert.Equal("1", CStr(GetF(f, "scanned")))
+        ' The path was taken: the next tick scans nothing again.
+        Assert.False(File.Exists(CStr(CallM(f, "get_rscanfile"))))
+    End Sub
+
+    <Fact>
+    Public Sub StartWithWindowsWritesTheLogonTaskForXvirusstart()
+        Dim f = MainForm()
+        Dim xml = CStr(GetF(f, "cdrive")) & "telvevik\startup.xml"
+        If File.Exists(xml) Then File.Delete(xml)
+        Try
+            f.CheckBox1.Checked = True
+            Assert.True(Settings.startup)
+            Assert.True(File.Exists(xml))
+            Assert.Contains(Application.StartupPath & "\xvirusstart.exe", File.ReadAllText(xml))
+        Finally
+            f.CheckBox1.Checked = False
+            If File.Exists(xml) Then File.Delete(xml)
+        End Try
+        Assert.False(Settings.startup)
+    End Sub
+
+    <Fact>
+    Public Sub TaskManagerListsTheProcessesAndKillsTheSelectedOne()
+        Dim child = Process.Start(New ProcessStartInfo("/bin/sleep", "120") With {.UseShellExecute = False})
+        Dim tm = Melvera.My.MyProject.Forms.Tmanager
+        Try
+            tm.Show()
+            Assert.True(WaitUntil(Function() tm.Visible AndAlso tm.ListView1.Items.Count > 1))
+            Dim row = tm.ListView1.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(4).Text = CStr(child.Id))
+            row.Selected = True
+            tm.Button9.PerformClick()
+            Assert.True(child.WaitForExit(10000))
+        Finally
+            If Not child.HasExited Then child.Kill()
+            tm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RestorePointTileOpensTheManagerAndLightsUp()
+        Dim f = MainForm()
+        CallM(f, "RestorePointTile_MouseEnter", f.PictureBox8, EventArgs.Empty)
+        Assert.Equal(Color.FromArgb(10, 10, 10), f.Panel3.BackColor)
+        CallM(f, "Panel3_Click", f.Panel3, EventArgs.Empty)
+        Try
+            Assert.True(Melvera.My.MyProject.Forms.rpmanager.Visible)
+        Finally
+            Melvera.My.MyProject.Forms.rpmanager.Close()
+            CallM(f, "RestorePointTile_MouseLeave", f.Label22, EventArgs.Empty)
+        End Try
+        Assert.Equal(Color.FromArgb(30, 30, 30), f.Panel3.BackColor)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsButtonOpensTheSettingsTab()
+        Dim f = MainForm()
+        f.Button7.PerformClick()
+        Try
+            Assert.True(f.settingstab.Visible)
+        Finally
+            CallM(f, "Label33_Click", f.Label33, EventArgs.Empty)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TrayMenuShowsItsCaptionsAndItsProtectionItemOpensTheShields()
+        Dim f = MainForm()
+        CallM(f, "ContextMenuStrip1_Opening", f.ContextMenuStrip1, New CancelEventArgs())
+        Assert.Equal(GetF(f, "ProtectionMenuItem"), f.ProtectionToolStripMenuItem.Text)
+        Assert.Equal(GetF(f, "MenuItem1"), f.ToolStripMenuItem1.Text)
+        f.ProtectionToolStripMenuItem.PerformClick()
+        Try
+            Assert.True(f.shieldstab.Visible)
+        Finally
+            CallM(f, "Label3_Click", f.Label3, EventArgs.Empty)
+        End Try
+    End Sub
+
+End Class

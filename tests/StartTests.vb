@@ -1,0 +1,134 @@
+Imports Melvera
+
+''' <summary>The main window: start, language, settings and their defaults, window handling.</summary>
+Public Class StartTests
+
+    Private ReadOnly S As Melvera.My.MySettings = Melvera.My.MySettings.Default
+
+    <Fact>
+    Public Sub MainWindowOpensWithItsTrayIconAndShields()
+        Dim f = MainForm()
+        Assert.True(f.Visible)
+        Assert.True(f.NotifyIcon1.Visible)
+        Assert.Equal("Enabled", f.Button19.Text)
+        Assert.Equal("You are secure!", f.Label10.Text)
+        Assert.Equal("UPDATE", f.Button5.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingALanguageChangesTheTextsOfTheWindows()
+        Dim f = MainForm()
+        Dim english = File.ReadAllText(Path.Combine(AppDir, "language", "English.lng"))
+        File.WriteAllText(Path.Combine(AppDir, "language", "Test.lng"),
+                          english.Replace("Enable=Enabled", "Enable=An").Replace("secure=You are secure!", "secure=Sicher!").Replace("low=Low", "low=Niedrig") &
+                          vbCrLf & "[login]" & vbCrLf & "Button2=Weiter" & vbCrLf)
+        Try
+            f.ComboBox1.Items.Add("Test")
+            f.ComboBox1.SelectedItem = "Test"
+            Assert.Equal("Test", S.lang)
+            Assert.Equal("An", f.Button19.Text)
+            Assert.Equal("Sicher!", f.Label10.Text)
+            ' The combos hold the new captions and still map them to the stored values.
+            f.ComboBox7.SelectedItem = "Niedrig"
+            Assert.Equal("Low", S.scanhlevel)
+            Dim l = Melvera.My.MyProject.Forms.login
+            l.Show()
+            Assert.Equal("Weiter", l.Button2.Text)
+            l.Close()
+        Finally
+            S.scanhlevel = "High"
+            f.ComboBox1.SelectedItem = "English"
+            f.ComboBox1.Items.Remove("Test")
+            File.Delete(Path.Combine(AppDir, "language", "Test.lng"))
+        End Try
+        Assert.Equal("Enabled", f.Button19.Text)
+        Assert.Equal("High", f.ComboBox7.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsAreSavedAndShownAgainAfterARestart()
+        Dim f = MainForm()
+        f.CheckBox7.Checked = True          ' scan only executables
+        f.CheckBox13.Checked = False        ' file guard size limit
+        f.ComboBox2.SelectedItem = "50MB"
+        f.ComboBox4.SelectedItem = "Ask the user"
+        f.ComboBox9.SelectedItem = "Monthly"
+        Try
+            S.Reload()
+            Assert.True(S.scanexe)
+            Assert.False(S.fgsizet)
+            Assert.Equal("50MB", S.scansize)
+            Assert.Equal("Ask the User", S.fgaction)
+            Assert.Equal("Monthly", S.schetime)
+            ' What the controls show comes from the saved settings.
+            f.CheckBox7.Checked = False
+            S.scanexe = True
+            CallM(f, "loadsettings", "load")
+            Assert.True(f.CheckBox7.Checked)
+            Assert.False(f.CheckBox13.Checked)
+            Assert.Equal("Ask the user", f.ComboBox4.Text)
+            Assert.Equal("Monthly", f.ComboBox9.Text)
+        Finally
+            S.Reset()
+            S.update = False : S.first = False : S.startup = False
+            CallM(f, "loadsettings", "load")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RestoreSettingsToDefaultRestoresThem()
+        Dim f = MainForm()
+        f.CheckBox8.Checked = False
+        f.ComboBox3.SelectedItem = "Lowest Priority"
+        f.ComboBox8.SelectedItem = "Low"
+        Using AutoClose()
+            CallM(f, "Button21_Click", f.Button21, EventArgs.Empty)
+        End Using
+        Assert.True(S.scanheur)
+        Assert.True(f.CheckBox8.Checked)
+        Assert.Equal("High Priority", S.scanprior)
+        Assert.Equal("High Priority", f.ComboBox3.Text)
+        Assert.Equal("High", S.fghlevel)
+        S.update = False : S.startup = False
+        f.Timer6.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub WindowHidesToTrayReopensAndDrags()
+        Dim f = MainForm()
+        f.Button1.PerformClick()
+        Pump()
+        Assert.False(f.Visible)
+        Assert.False(f.IsDisposed)
+        CallM(f, "NotifyIcon1_MouseDoubleClick", f.NotifyIcon1, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        Pump()
+        Assert.True(f.Visible)
+        f.Location = New Point(100, 100)
+        Cursor.Position = New Point(150, 110)
+        CallM(f, "FormMenu_MouseDown", f, New MouseEventArgs(MouseButtons.Left, 1, 50, 10, 0))
+        Cursor.Position = New Point(250, 160)
+        CallM(f, "FormMenu_MouseMove", f, New MouseEventArgs(MouseButtons.Left, 0, 50, 10, 0))
+        CallM(f, "FormMenu_MouseUp", f, New MouseEventArgs(MouseButtons.Left, 1, 50, 10, 0))
+        Assert.Equal(New Point(200, 150), f.Location)
+    End Sub
+
+    <Fact>
+    Public Sub MissingDatabaseAsksForAnUpdate()
+        Dim f = MainForm()
+        Dim seen As New List(Of String)
+        Using AutoClose(seen)
+            CallM(f, "checkdb")
+        End Using
+        Assert.Empty(seen)
+        File.Move(Path.Combine(AppDir, "reglist.db"), Path.Combine(AppDir, "reglist.db.bak"))
+        Try
+            Using AutoClose(seen)
+                CallM(f, "checkdb")
+            End Using
+        Finally
+            File.Move(Path.Combine(AppDir, "reglist.db.bak"), Path.Combine(AppDir, "reglist.db"))
+        End Try
+        Assert.Single(seen)
+    End Sub
+
+End Class
