@@ -12,5 +12,31 @@ cd "$here/drive"
 ln -sfn 'C:\' C:
 # Keys every Windows has, under which the Explorer menu entries go (Mono's registry).
 mkdir -p /etc/mono/registry/ClassesRoot/folder/shell '/etc/mono/registry/ClassesRoot/*/shell' 2> /dev/null || true
-export SystemDrive=C: MONO_IOMAP=all
+export SystemDrive="$here/drive/C:" MONO_IOMAP=all
+# The update server and the cloud scan are the vendor's: on a first start the two settings that
+# hold their addresses point at the stand-in (stubs/UpdateServer) on this machine, port $PORT.
+cfg=${XDG_DATA_HOME:-$HOME/.local/share}/Melvera/Melvera.exe_Url_$(printf 'file://%s' "$bin/Melvera.exe" | sha1sum | cut -c1-40)
+if [ ! -f "$cfg/user.config" ]; then
+    mkdir -p "$cfg"
+    cat > "$cfg/user.config" <<XML
+<?xml version="1.0" encoding="utf-8"?>
+<configuration>
+  <configSections>
+    <sectionGroup name="userSettings" type="System.Configuration.UserSettingsGroup, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089">
+      <section name="Melvera.My.MySettings" type="System.Configuration.ClientSettingsSection, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089" requirePermission="false" />
+    </sectionGroup>
+  </configSections>
+  <userSettings>
+    <Melvera.My.MySettings>
+      <setting name="updateserver" serializeAs="String">
+        <value>http://127.0.0.1:${PORT:-8080}/update/</value>
+      </setting>
+      <setting name="cloudscan" serializeAs="String">
+        <value>http://127.0.0.1:${PORT:-8080}/cloudscan.php</value>
+      </setting>
+    </Melvera.My.MySettings>
+  </userSettings>
+</configuration>
+XML
+fi
 exec mono "$bin/Melvera.exe" "$@"

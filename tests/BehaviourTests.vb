@@ -65,7 +65,7 @@ Public Class BehaviourTests
         End Try
     End Sub
 
-    ''' <summary>A copy of /bin/sleep named name in the test folder, made unique by a tail.</summary>
+    ''' <summary>A copy of /bin/sleep (mode kept) named name in the test folder, made unique by a tail.</summary>
     Private Function Make(name As String) As String
         Dim p = Path.Combine(Dir, name)
         File.Copy("/bin/sleep", p)
@@ -73,7 +73,6 @@ Public Class BehaviourTests
             Dim tail = Guid.NewGuid.ToByteArray
             fs.Write(tail, 0, tail.Length)
         End Using
-        Process.Start("/bin/chmod", "+x '" & p & "'").WaitForExit()
         Return p
     End Function
 

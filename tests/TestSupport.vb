@@ -112,7 +112,7 @@ Public Module TestSupport
             ' to it for the paths that MONO_IOMAP turns into "C:/".
             Environment.CurrentDirectory = AppDir
             Process.Start(New ProcessStartInfo("/bin/sh", "-c ""mkdir -p 'C:\' && ln -sfn 'C:\' C:""") With {.UseShellExecute = False, .WorkingDirectory = AppDir}).WaitForExit()
-            Environment.SetEnvironmentVariable("SystemDrive", "C:")
+            Environment.SetEnvironmentVariable("SystemDrive", DriveDir)
             ' Keys every Windows has, which the Explorer menu entries go under.
             Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Folder\Shell").Close()
             Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("*\Shell").Close()

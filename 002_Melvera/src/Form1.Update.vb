@@ -33,6 +33,11 @@ Partial Public Class Form1
         updfailed = False
         updcancel = False
         upderror = erroroccurred
+        ' Started from Form1_Load, the window may not exist yet; Invoke runs on the UI thread only
+        ' once it does.
+        Do Until IsHandleCreated
+            Thread.Sleep(50)
+        Loop
         Invoke(New MethodInvoker(AddressOf Timer3.Start))
 
         Try
