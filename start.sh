@@ -6,7 +6,12 @@
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
 bin=$here/002_Melvera/src/bin/Debug/net48
-[ -f "$bin/Melvera.exe" ] || dotnet build "$here/002_Melvera/src/Melvera.vbproj" > /dev/null
+if [ ! -f "$bin/Melvera.exe" ]; then
+    for p in 002_Melvera/src/Melvera 002_Melvera/shellfile/shellfile 002_Melvera/shellfolder/shellfolder \
+             002_Melvera/xvirusstart/xvirusstart stubs/ToolStandIn/ToolStandIn; do
+        dotnet build "$here/$p.vbproj" > /dev/null
+    done
+fi
 mkdir -p "$here/drive/C:\\"
 cd "$here/drive"
 ln -sfn 'C:\' C:

@@ -81,7 +81,7 @@ Public Class BehaviourTests
     ''' again only when the number changes).
     ''' </summary>
     Private Function Run(p As String) As String
-        Hold(Function() CStr(GetF(MainForm(), "processcount")) = CStr(Process.GetProcesses.Length), 6000)
+        WaitUntil(Function() CStr(GetF(MainForm(), "processcount")) = CStr(Process.GetProcesses.Length), 6000)
         started.Add(Process.Start(p, "60"))
         Return p
     End Function
@@ -106,11 +106,12 @@ Public Class BehaviourTests
     End Function
 
     ''' <summary>
-    ''' The guard has asked for an alert on the program at p (startupalertb is set just before):
-    ''' the program is ended and the file made a Windows executable, then the UI thread shows it.
+    ''' The guard has asked for an alert on the program at p (a smart alert adds p to behdb just
+    ''' before, the hidden-file alert sets startupalertb): the program is ended and the file made a
+    ''' Windows executable, then the UI thread shows the alert.
     ''' </summary>
-    Private Function Raised(f As Melvera.Form1, p As String) As Melvera.hidalert
-        Assert.True(Hold(Function() f.startupalertb), "the guard raised no alert")
+    Private Function Raised(f As Melvera.Form1, p As String, Optional hidden As Boolean = False) As Melvera.hidalert
+        Assert.True(Hold(Function() If(hidden, f.startupalertb, Listed(f, "behdb", p))), "the guard raised no alert")
         For Each pr In started
             If Not pr.HasExited Then pr.Kill()
             pr.WaitForExit()
@@ -131,7 +132,7 @@ Public Class BehaviourTests
     Public Sub HiddenProgramRaisesHidalertAndQuarantineMovesIt()
         Guard(Sub(f)
                   Dim p = Run(Make(".hidden" & Now.Ticks))
-                  Dim a = Raised(f, p)
+                  Dim a = Raised(f, p, True)
                   Assert.Equal("Behavior: Hidden File", a.Label3.Text)
                   Assert.Equal(p, a.TextBox1.Text)
                   a.Button2.PerformClick()
