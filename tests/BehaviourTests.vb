@@ -24,8 +24,8 @@ Public Class BehaviourTests
 
     ''' <summary>
     ''' Runs body with the guard as the defaults (file guard off so it leaves the test's programs
-    ''' alone), the cloud scan at the stand-in on 127.0.0.1 (answering from Dir/cloud.txt), and everything
-    ''' restored afterwards.
+    ''' alone) and the cloud scan at the stand-in on 127.0.0.1 (answering from Dir/cloud.txt); the
+    ''' setting stays on 127.0.0.1 afterwards, as no test may reach the default address.
     ''' </summary>
     Private Sub Guard(body As Action(Of Melvera.Form1))
         Dim f = MainForm()
@@ -36,7 +36,6 @@ Public Class BehaviourTests
         File.WriteAllText(Path.Combine(Dir, "cloud.txt"), "")
         srv = New Global.UpdateServer.Server(port, Dir)
         srv.Start()
-        Dim oldcloud = S.cloudscan
         S.cloudscan = "http://127.0.0.1:" & port & "/cloudscan.php"
         S.fileguard = False
         f.startupalertb = False
@@ -54,7 +53,6 @@ Public Class BehaviourTests
             Next
             Pump(50)
             srv.Stop()
-            S.cloudscan = oldcloud
             S.fileguard = True
             S.gamemode = False
             f.startupalertb = False
@@ -111,7 +109,13 @@ Public Class BehaviourTests
     ''' Windows executable, then the UI thread shows the alert.
     ''' </summary>
     Private Function Raised(f As Melvera.Form1, p As String, Optional hidden As Boolean = False) As Melvera.hidalert
-        Assert.True(Hold(Function() If(hidden, f.startupalertb, Listed(f, "behdb", p))), "the guard raised no alert")
+        ' While p is not in behdb a pending alert is another program's, which the UI may show.
+        Assert.True(Hold(Function()
+                             If hidden Then Return f.startupalertb
+                             If Listed(f, "behdb", p) Then Return True
+                             If f.startupalertb Then Application.DoEvents()
+                             Return False
+                         End Function), "the guard raised no alert")
         For Each pr In started
             If Not pr.HasExited Then pr.Kill()
             pr.WaitForExit()
@@ -188,7 +192,7 @@ Public Class BehaviourTests
                   Dim p = Make("good" & Now.Ticks)
                   File.WriteAllText(Path.Combine(Dir, "cloud.txt"), HashOf(p) & ",5,1")
                   Run(p)
-                  Assert.True(Hold(Function() Listed(f, "behdb", p)))
+                  Assert.True(WaitUntil(Function() Listed(f, "behdb", p)))
                   Assert.True(Listed(f, "whitelist", p))
                   Assert.False(f.startupalertb)
               End Sub)
@@ -200,7 +204,7 @@ Public Class BehaviourTests
                   Dim p = Make(".trusted" & Now.Ticks)
                   DirectCast(GetF(f, "whitelist"), List(Of String)).Add(HashOf(p))
                   Run(p)
-                  Assert.True(Hold(Function() Listed(f, "localwhitelist", p)))
+                  Assert.True(WaitUntil(Function() Listed(f, "localwhitelist", p)))
                   Assert.False(f.startupalertb)
               End Sub)
     End Sub
@@ -210,7 +214,7 @@ Public Class BehaviourTests
         Guard(Sub(f)
                   S.gamemode = True
                   Dim p = Run(Make(".game" & Now.Ticks))
-                  Assert.True(Hold(Function() Listed(f, "behdb", p)))
+                  Assert.True(WaitUntil(Function() Listed(f, "behdb", p)))
                   Pump(300)
                   Assert.False(f.startupalertb)
                   Assert.Null(Alert(Of Melvera.hidalert)(p))
@@ -277,6 +281,12 @@ Public Class BehaviourTests
                       f.localwhitelist.Remove(listed)
                       SetRun(listed, Nothing)
                       SetRun(quiet, Nothing)
+                      ' The guard looks only when the number of values changes: let it see the
+                      ' number again, so that the next test's new value is a change.
+                      S.gamemode = False
+                      Using k = Registry.CurrentUser.OpenSubKey(RunKey)
+                          WaitUntil(Function() CStr(GetF(f, "r2count")) = CStr(k.ValueCount), 6000)
+                      End Using
                   End Try
               End Sub)
     End Sub

@@ -179,7 +179,11 @@ Public Class ScannerTests
     <Fact>
     Public Sub QuickScanFindsARunningProgramWithAListedHash()
         Dim exe = Path.Combine(dir, "harmless_proc")
-        Process.Start("cp", "/bin/sleep " & exe).WaitForExit()
+        ' A copy of sleep with a hash of its own, so that no other program matches the database.
+        Process.Start("sh", "-c ""cat /bin/sleep > '" & exe & "' && echo " & Guid.NewGuid().ToString("N") & " >> '" & exe & "' && chmod +x '" & exe & "'""").WaitForExit()
+        ' The file guard would act on the new program first.
+        Melvera.My.MySettings.Default.fileguard = False
+        cleanup.Add(Sub() Melvera.My.MySettings.Default.fileguard = True)
         Dim p = Process.Start(exe, "120")
         cleanup.Add(Sub() p.Kill())
         Dbs(md5s:={HashOf(exe)})

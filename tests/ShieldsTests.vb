@@ -165,7 +165,11 @@ Public Class ShieldsTests
             Assert.True(WaitUntil(Function() tm.Visible AndAlso tm.ListView1.Items.Count > 1))
             Dim row = tm.ListView1.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(4).Text = CStr(child.Id))
             row.Selected = True
-            tm.Button9.PerformClick()
+            ' Under Mono, reading the name of the process just killed may throw: the handler then
+            ' shows the error in a message box.
+            Using AutoClose()
+                tm.Button9.PerformClick()
+            End Using
             Assert.True(child.WaitForExit(10000))
         Finally
             If Not child.HasExited Then child.Kill()
