@@ -71,6 +71,7 @@ Public Class StartTests
         Finally
             S.Reset()
             S.update = False : S.first = False : S.startup = False
+            S.updateserver = "http://127.0.0.1:9/update/" : S.cloudscan = "http://127.0.0.1:9/cloudscan.php"
             CallM(f, "loadsettings", "load")
         End Try
     End Sub

@@ -117,6 +117,10 @@ Public Module TestSupport
             Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Folder\Shell").Close()
             Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("*\Shell").Close()
             Melvera.My.MySettings.Default.Reset()
+            ' The vendor's servers are never called: their settings point at a closed local port
+            ' unless a test starts the stand-in.
+            Melvera.My.MySettings.Default.updateserver = "http://127.0.0.1:9/update/"
+            Melvera.My.MySettings.Default.cloudscan = "http://127.0.0.1:9/cloudscan.php"
             Melvera.My.MySettings.Default.update = False
             Melvera.My.MySettings.Default.first = False
             Melvera.My.MySettings.Default.startup = False

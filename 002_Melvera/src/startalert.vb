@@ -30,7 +30,9 @@ Public Class startalert
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        y = y - 2
+        ' Rises 2 pixels a tick and stops at the bottom edge of the working area, whatever the
+        ' parity of the form's height after scaling.
+        y = Math.Max(y - 2, Screen.PrimaryScreen.WorkingArea.Height - Me.Height)
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
         If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             If My.Settings.bgsound = True Then

@@ -142,10 +142,9 @@ Public Class usbalert
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         y -= 2
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
-        ' The stop test needs an exact match, so the start and resting heights must differ by an
-        ' even number of pixels. For example, a 1040-high working area and a 192-high form rest at
-        ' 848 after 96 ticks.
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        ' The form stops once it has risen to its full height, e.g. a 1040-high working area and
+        ' a 192-high form rest at 848 after 96 ticks.
+        If y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             If My.Settings.usbsound Then
                 My.Computer.Audio.Play(My.Resources.telvevik_alert, AudioPlayMode.Background)
             End If
