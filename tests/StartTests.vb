@@ -90,8 +90,9 @@ Public Class StartTests
         Assert.Equal("High Priority", S.scanprior)
         Assert.Equal("High Priority", f.ComboBox3.Text)
         Assert.Equal("High", S.fghlevel)
-        S.update = False : S.startup = False
-        f.Timer6.Stop()
+        ' Back to the test defaults through the controls, so that they show them too.
+        f.CheckBox4.Checked = False
+        f.CheckBox1.Checked = False
     End Sub
 
     <Fact>

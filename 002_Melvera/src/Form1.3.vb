@@ -12,12 +12,14 @@ Partial Public Class Form1
 
         Dim cmdline As String() = Environment.GetCommandLineArgs
         ' Index 0 is the program path, so arguments start at 1. With -boot the window starts
-        ' hidden and out of the taskbar. Load runs while the form is being shown, so the hide is
-        ' posted to run after that.
+        ' hidden and out of the taskbar. Load runs while the form is being shown, so both are
+        ' posted to run once it is shown.
         For i As Integer = 1 To cmdline.Length - 1
             If cmdline(i) = "-boot" Then
-                Me.ShowInTaskbar = False
-                Me.BeginInvoke(New MethodInvoker(AddressOf Hide))
+                Me.BeginInvoke(New MethodInvoker(Sub()
+                                                     Me.ShowInTaskbar = False
+                                                     Me.Hide()
+                                                 End Sub))
             End If
         Next
 
