@@ -55,6 +55,7 @@ Public Class BehaviourTests
             srv.Stop()
             S.fileguard = True
             S.gamemode = False
+            S.bgsmart = True
             f.startupalertb = False
             Try
                 Directory.Delete(Dir, True)
@@ -135,6 +136,9 @@ Public Class BehaviourTests
     <Fact>
     Public Sub HiddenProgramRaisesHidalertAndQuarantineMovesIt()
         Guard(Sub(f)
+                  ' Only the hidden-file alert: the smart alert of another new program would look
+                  ' the same to Raised.
+                  S.bgsmart = False
                   Dim p = Run(Make(".hidden" & Now.Ticks))
                   Dim a = Raised(f, p, True)
                   Assert.Equal("Behavior: Hidden File", a.Label3.Text)

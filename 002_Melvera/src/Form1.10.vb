@@ -66,16 +66,7 @@ Partial Public Class Form1
         ' Button5 shows updatecap only when no update is running. This stops a second update
         ' thread from starting.
         If Button5.Text = updatecap Then
-            Button5.Text = updatingcap & " 0/7"
-            Button5.Width = 103
-            Button5.Height = 70
-            Button5.TextAlign = ContentAlignment.TopCenter
-            Button11.Visible = True
-            silent = "2"
-            updatework = New System.Threading.Thread(AddressOf checkupdate)
-            updatework.IsBackground = True
-            updatework.Priority = Threading.ThreadPriority.AboveNormal
-            updatework.Start()
+            startupdate("2")
         End If
     End Sub
     Private Sub ProtectionToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProtectionToolStripMenuItem.Click
@@ -183,24 +174,7 @@ Partial Public Class Form1
 
         Try
             FolderBrowserDialog1.SelectedPath = deviceletter
-            customsca = True
-            viruss = loadingscan
-            ListView1.Items.Clear()
-            scanned = "0"
-            ffcount = 0
-            files.Text = "0"
-            threats.Text = "0"
-            timesec.Text = "00:00:00"
-            scannerlist.Clear()
-            ProgressBar2.Value = "0"
-            Button6.Image = My.Resources.appbar_magnify_browse
-            ' The stopwatch is reset before starting, so the elapsed time shown begins at zero for
-            ' each scan.
-            watch.Reset()
-            watch.Start()
-            Timer1.Start()
-            Button10.Enabled = True
-            isscanning = True
+            scanprep(True)
             custom = New System.Threading.Thread(AddressOf customscan)
             custom.IsBackground = True
             custom.Start()

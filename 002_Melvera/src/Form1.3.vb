@@ -79,17 +79,7 @@ Partial Public Class Form1
 
         'Startup Update
         If My.Settings.update Then
-            Button5.Text = updatingcap & "0/7"
-            Button5.Width = 103
-            Button5.Height = 70
-            Button5.TextAlign = ContentAlignment.TopCenter
-            Button11.Visible = True
-            silent = "1"
-            updatework = New Thread(AddressOf checkupdate)
-            ' As a background thread it does not keep the process alive after the form closes.
-            updatework.IsBackground = True
-            updatework.Priority = ThreadPriority.AboveNormal
-            updatework.Start()
+            startupdate("1")
         Else
 
             ' loaddb and checkdb are outside any Try. An exception from them ends Form1_Load and

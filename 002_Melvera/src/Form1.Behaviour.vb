@@ -7,11 +7,7 @@ Partial Public Class Form1
     ''' startupalertb when it closes.
     ''' </summary>
     Private Sub showhidalert(path As String)
-        Invoke(New MethodInvoker(Sub()
-                                     Dim alert As New hidalert
-                                     alert.Label1.Text = path
-                                     alert.Show()
-                                 End Sub))
+        showhid(path, Nothing, Nothing)
     End Sub
 
     Private Sub showscriptalert(path As String)
@@ -26,24 +22,27 @@ Partial Public Class Form1
     ''' A suspicious name (x.pdf.exe) or a low reputation: hidalert with the "smart" texts.
     ''' </summary>
     Private Sub showsmartalert(path As String)
-        Invoke(New MethodInvoker(Sub()
-                                     Dim alert As New hidalert
-                                     alert.Label1.Text = path
-                                     alert.alertkey = "smart"
-                                     alert.Label3.Text = "Behavior: Suspicious File"
-                                     alert.Show()
-                                 End Sub))
+        showhid(path, "smart", "Behavior: Suspicious File")
     End Sub
 
     ''' <summary>
     ''' The cloud scan found more bad than good votes: hidalert with the "smart2" texts.
     ''' </summary>
     Private Sub showsmartalert2(path As String)
+        showhid(path, "smart2", "Cloud: Malicious File")
+    End Sub
+
+    ''' <summary>
+    ''' hidalert for path; with key, the language key (and its English text) of its Label3.
+    ''' </summary>
+    Private Sub showhid(path As String, key As String, caption As String)
         Invoke(New MethodInvoker(Sub()
                                      Dim alert As New hidalert
                                      alert.Label1.Text = path
-                                     alert.alertkey = "smart2"
-                                     alert.Label3.Text = "Cloud: Malicious File"
+                                     If key IsNot Nothing Then
+                                         alert.alertkey = key
+                                         alert.Label3.Text = caption
+                                     End If
                                      alert.Show()
                                  End Sub))
     End Sub

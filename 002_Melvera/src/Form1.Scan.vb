@@ -87,7 +87,8 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' The same resets usbscan3 does before its thread starts.
+    ''' The resets before a scan thread starts (the buttons, usbscan3, the scheduled scan);
+    ''' customscanflag skips the registry scan.
     ''' </summary>
     Private Sub scanprep(customscanflag As Boolean)
         scanoptions(False)
@@ -103,6 +104,8 @@ Partial Public Class Form1
         scannerlist.Clear()
         ProgressBar2.Value = "0"
         Button6.Image = My.Resources.appbar_magnify_browse
+        ' The stopwatch is reset before starting, so the elapsed time shown begins at zero for
+        ' each scan.
         watch.Reset()
         watch.Start()
         Timer1.Start()

@@ -131,8 +131,12 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub loadsettings(mode As String)
         loadset = True
-        ComboBox1.SelectedItem = My.Settings.lang
-        load_lng(mode)
+        ' A new selection reads the language through ComboBox1's handler.
+        If Equals(ComboBox1.SelectedItem, My.Settings.lang) Then
+            load_lng(mode)
+        Else
+            ComboBox1.SelectedItem = My.Settings.lang
+        End If
 
         CheckBox1.Checked = My.Settings.startup
         CheckBox2.Checked = My.Settings.rightclickscan

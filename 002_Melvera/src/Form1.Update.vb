@@ -198,6 +198,10 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Starts checkupdate with Button5 showing the progress: Form1_Load with silent "1", the tray
+    ''' menu and Button5 with "2", Timer6 with "0".
+    ''' </summary>
     Private Sub startupdate(mode As String)
         Button5.Text = updatingcap & " 0/7"
         Button5.Width = 103
@@ -206,6 +210,7 @@ Partial Public Class Form1
         Button11.Visible = True
         silent = mode
         updatework = New System.Threading.Thread(AddressOf checkupdate)
+        ' As a background thread it does not keep the process alive after the form closes.
         updatework.IsBackground = True
         updatework.Priority = Threading.ThreadPriority.AboveNormal
         updatework.Start()
