@@ -206,7 +206,8 @@ Public Class ScannerTests
             k.SetValue("Other", "harmless.exe")
         End Using
         cleanup.Add(Sub() Registry.CurrentUser.DeleteSubKeyTree(sub1, False))
-        Dbs(reg:={"key|hkcu|" & sub1, "x|hkcu|" & sub1 & "|Run|harmless.exe", "x|hkcu|" & sub1 & "|Other|different.exe"})
+        ' A value whose data differs, and one under a key that does not exist, are not listed.
+        Dbs(reg:={"key|hkcu|" & sub1, "x|hkcu|" & sub1 & "|Run|harmless.exe", "x|hkcu|" & sub1 & "|Other|different.exe", "x|hkcu|" & sub1 & "Missing|Run|harmless.exe"})
         CallM(F, "Button23_Click", F.Button23, EventArgs.Empty)
         WaitScanEnd()
         Dim threats = Found()
@@ -214,7 +215,7 @@ Public Class ScannerTests
         Dim valueText = "HKEY_CURRENT_USER\" & sub1 & "|Run|harmless.exe"
         Assert.Equal("Registry.Key", threats(keyText))
         Assert.Equal("Registry.Value", threats(valueText))
-        Assert.False(threats.Keys.Any(Function(t) t.Contains("Other")))
+        Assert.Equal(2, threats.Count)
         Check(valueText)
         Using AutoClose()
             F.Button16.PerformClick()
@@ -227,35 +228,41 @@ Public Class ScannerTests
         Assert.Null(Registry.CurrentUser.OpenSubKey(sub1))
     End Sub
 
-    ''' <summary>Full scan: every ready drive goes through foo. Under Linux "/" is huge, so it is started and cancelled.</summary>
+    ''' <summary>
+    ''' Full scan: every ready drive through foo, to its end. Under Linux the drives are "/" and its
+    ''' mounts, with /proc and /dev files that never end when read.
+    ''' </summary>
     <Fact>
-    Public Sub FullScanWalksTheDrivesAndCancels()
+    Public Sub FullScanOfEveryDriveEndsAndFindsAPlantedFile()
+        Dim planted = Path.Combine(Path.GetTempPath(), "fullscan_" & Guid.NewGuid().ToString("N") & ".bin")
+        File.WriteAllText(planted, "harmless planted file " & planted)
+        cleanup.Add(Sub() File.Delete(planted))
+        Dbs(md5s:={HashOf(planted)})
         F.Button6.PerformClick()
         F.Button3.PerformClick()
         Assert.True(F.isscanning)
-        Assert.True(WaitUntil(Function() CInt(GetF(F, "ffcount")) > 100, 60000))
-        Dim full = CType(GetF(F, "full"), Threading.Thread)
-        Assert.True(full.IsAlive)
-        F.Button10.PerformClick()
-        Assert.True(WaitUntil(Function() Not full.IsAlive, 60000))
-        Assert.False(F.isscanning)
-        Assert.False(F.Button10.Enabled)
-        Assert.Equal("RUN A SCAN", F.Button6.Text)
+        Assert.True(WaitUntil(Function() Not F.isscanning, 300000), "the full scan did not end")
+        Assert.Equal("Trojan.Generic", Found()(planted))
     End Sub
 
     ''' <summary>Pause stops the scan until Resume; Cancel (here while paused) ends it.</summary>
     <Fact>
     Public Sub ScanPausesResumesAndCancels()
-        ' Files of 3 MB take the scanner a while each, so the scan can be caught midway.
+        ' Every file is listed: the scan thread waits while the UI thread shows each one (Invoke),
+        ' and Pause is clicked when the second is shown.
         For n = 1 To 40
-            File.WriteAllBytes(Path.Combine(dir, "f" & n & ".bin"), New Byte(3 * 1048576) {})
+            File.WriteAllBytes(Path.Combine(dir, "f" & n & ".bin"), New Byte(1023) {})
         Next
+        Dbs(md5s:={HashOf(Path.Combine(dir, "f1.bin"))})
         Dim scanned As Func(Of Integer) = Function() CInt(GetF(F, "scanned"))
+        Dim pauseAtTwo As EventHandler = Sub()
+                                             If F.threats.Text = "2" Then F.Button14.PerformClick()
+                                         End Sub
         For Each resumeIt In {True, False}
+            AddHandler F.threats.TextChanged, pauseAtTwo
             F.usbscan3(dir)
-            Assert.True(WaitUntil(Function() F.Button14.Enabled AndAlso scanned() >= 2))
-            F.Button14.PerformClick()
-            Assert.Equal("Resume Scan", F.Button14.Text)
+            Assert.True(WaitUntil(Function() F.Button14.Text = "Resume Scan"))
+            RemoveHandler F.threats.TextChanged, pauseAtTwo
             Pump(300)
             Dim paused = scanned()
             Pump(800)
@@ -339,19 +346,29 @@ Public Class ScannerTests
         Assert.Empty(Found())
     End Sub
 
+    ''' <summary>The period counts from the stored lastautoscan across a restart; ticking the box by hand restarts it.</summary>
     <Fact>
     Public Sub ScheduledScanStartsWhenItsPeriodHasPassed()
+        F.CheckBox26.Checked = False
         S.sche = True
         S.schetime = "Daily"
         S.lastautoscan = CStr(Date.Now.AddHours(-2))
         CallM(F, "Timer5_Tick", F.Timer5, EventArgs.Empty)
         Assert.False(F.isscanning)
         S.lastautoscan = CStr(Date.Now.AddDays(-2))
+        ' As at a restart, the settings are shown again.
+        CallM(F, "loadsettings", "load")
+        Assert.True(F.CheckBox26.Checked)
         CallM(F, "Timer5_Tick", F.Timer5, EventArgs.Empty)
         Assert.True(F.isscanning)
         Assert.True(CType(GetF(F, "quick"), Threading.Thread).IsAlive)
         Assert.True(Date.Parse(S.lastautoscan) > Date.Now.AddMinutes(-1))
         WaitScanEnd()
+        S.lastautoscan = CStr(Date.Now.AddDays(-2))
+        F.CheckBox26.Checked = False
+        F.CheckBox26.Checked = True
+        Assert.True(Date.Parse(S.lastautoscan) > Date.Now.AddMinutes(-1))
+        F.CheckBox26.Checked = False
     End Sub
 #End Region
 

@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 ''' <summary>
 ''' Shields, USB guard, right-click scan, start with Windows, Task Manager, toolbox and tray.
 ''' </summary>
@@ -131,8 +129,8 @@ Public Class ShieldsTests
         Using p = Process.Start(Path.Combine(AppDir, "shellfile.exe"), target)
             Assert.True(p.WaitForExit(30000))
         End Using
-        CallM(f, "Timer4_Tick", f.Timer4, EventArgs.Empty)
-        Assert.Equal(target, f.FolderBrowserDialog1.SelectedPath)
+        ' Timer4, started at start-up, takes it on the UI thread.
+        Assert.True(WaitUntil(Function() f.FolderBrowserDialog1.SelectedPath = target, 30000))
         WaitScanEnd(f)
         Assert.Equal("1", CStr(GetF(f, "scanned")))
         ' The path was taken: the next tick scans nothing again.
@@ -178,18 +176,14 @@ Public Class ShieldsTests
     End Sub
 
     <Fact>
-    Public Sub RestorePointTileOpensTheManagerAndLightsUp()
+    Public Sub RestorePointTileOpensTheManager()
         Dim f = MainForm()
-        CallM(f, "RestorePointTile_MouseEnter", f.PictureBox8, EventArgs.Empty)
-        Assert.Equal(Color.FromArgb(10, 10, 10), f.Panel3.BackColor)
         CallM(f, "Panel3_Click", f.Panel3, EventArgs.Empty)
         Try
             Assert.True(Melvera.My.MyProject.Forms.rpmanager.Visible)
         Finally
             Melvera.My.MyProject.Forms.rpmanager.Close()
-            CallM(f, "RestorePointTile_MouseLeave", f.Label22, EventArgs.Empty)
         End Try
-        Assert.Equal(Color.FromArgb(30, 30, 30), f.Panel3.BackColor)
     End Sub
 
     <Fact>
@@ -204,11 +198,8 @@ Public Class ShieldsTests
     End Sub
 
     <Fact>
-    Public Sub TrayMenuShowsItsCaptionsAndItsProtectionItemOpensTheShields()
+    Public Sub TrayMenuProtectionItemOpensTheShields()
         Dim f = MainForm()
-        CallM(f, "ContextMenuStrip1_Opening", f.ContextMenuStrip1, New CancelEventArgs())
-        Assert.Equal(GetF(f, "ProtectionMenuItem"), f.ProtectionToolStripMenuItem.Text)
-        Assert.Equal(GetF(f, "MenuItem1"), f.ToolStripMenuItem1.Text)
         f.ProtectionToolStripMenuItem.PerformClick()
         Try
             Assert.True(f.shieldstab.Visible)

@@ -69,9 +69,9 @@ Public Class StartTests
             Assert.Equal("Ask the user", f.ComboBox4.Text)
             Assert.Equal("Monthly", f.ComboBox9.Text)
         Finally
-            S.Reset()
-            S.update = False : S.first = False : S.startup = False
-            S.updateserver = "http://127.0.0.1:9/update/" : S.cloudscan = "http://127.0.0.1:9/cloudscan.php"
+            ' Back to the defaults, the server addresses kept at this machine.
+            S.scanexe = False : S.fgsizet = True : S.scansize = "10MB" : S.fgaction = "Clean" : S.schetime = "Weekly"
+            S.Save()
             CallM(f, "loadsettings", "load")
         End Try
     End Sub
@@ -95,9 +95,12 @@ Public Class StartTests
         f.CheckBox1.Checked = False
     End Sub
 
+    ''' <summary>Hidden out of the taskbar as after -boot: under Mono the window is rebuilt and raises Load again.</summary>
     <Fact>
     Public Sub WindowHidesToTrayReopensAndDrags()
         Dim f = MainForm()
+        Dim languages = f.ComboBox1.Items.Count
+        f.ShowInTaskbar = False
         f.Button1.PerformClick()
         Pump()
         Assert.False(f.Visible)
@@ -105,6 +108,8 @@ Public Class StartTests
         CallM(f, "NotifyIcon1_MouseDoubleClick", f.NotifyIcon1, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
         Pump()
         Assert.True(f.Visible)
+        ' Form1_Load's work ran once: the languages are not listed again.
+        Assert.Equal(languages, f.ComboBox1.Items.Count)
         f.Location = New Point(100, 100)
         Cursor.Position = New Point(150, 110)
         CallM(f, "FormMenu_MouseDown", f, New MouseEventArgs(MouseButtons.Left, 1, 50, 10, 0))

@@ -262,4 +262,33 @@ Public Class WindowsTests
         Assert.Contains(f, Application.OpenForms.Cast(Of Form))
     End Sub
 
+    ''' <summary>
+    ''' Yes ends the process, so TrayClose_Yes runs in a second test run of its own (the Exit
+    ''' trait, left out of the main run): that process ends, with the settings saved.
+    ''' </summary>
+    <Fact>
+    Public Sub TrayClose_YesSavesTheSettingsAndEndsTheProcess()
+        Dim marker = Guid.NewGuid().ToString("N")
+        Dim info As New ProcessStartInfo("mono", "xunit.console.exe Melvera.Tests.dll -noshadow -noappdomain -trait Run=Exit") With {.WorkingDirectory = AppDir, .UseShellExecute = False, .RedirectStandardOutput = True}
+        info.EnvironmentVariables("EXIT_MARKER") = marker
+        Using p = Process.Start(info)
+            p.BeginOutputReadLine()
+            Assert.True(p.WaitForExit(120000), "the process did not end")
+        End Using
+        Settings.Reload()
+        Assert.Equal(marker, Settings.lastautoscan)
+    End Sub
+
+    <Fact, Trait("Run", "Exit")>
+    Public Sub TrayClose_Yes()
+        Dim f = MainForm()
+        Settings.lastautoscan = Environment.GetEnvironmentVariable("EXIT_MARKER")
+        Using New Dialogs(Sub(w)
+                              If TypeOf w Is Melvera.areyousure Then CType(w, Melvera.areyousure).Button2.PerformClick()
+                          End Sub)
+            CallM(f, "CloseToolStripMenuItem_Click", f, EventArgs.Empty)
+            WaitUntil(Function() False, 60000)
+        End Using
+    End Sub
+
 End Class

@@ -264,7 +264,7 @@ skipper:
         Try
             FileSystemWatcher1.Path = Environ("SystemDrive") & "\"
             If My.Settings.rightclickscan = True Then
-                Timer4.Start()
+                Invoke(New MethodInvoker(AddressOf Timer4.Start))
             End If
             If My.Settings.fileguard = True Then
                 If My.Settings.fgaccess = True Then

@@ -8,7 +8,12 @@ Partial Public Class Form1
     'Form1 | Telvevik
     'Form1 | Telvevik
 
+    ''' <summary>Under Mono a rebuilt window (ShowInTaskbar) raises Load again: the start runs once.</summary>
+    Dim loadstarted As Boolean
+
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If loadstarted Then Exit Sub
+        loadstarted = True
 
         Dim cmdline As String() = Environment.GetCommandLineArgs
         ' Index 0 is the program path, so arguments start at 1. With -boot the window starts

@@ -81,6 +81,10 @@ Partial Public Class Form1
             End If
             Dim info As New IO.FileInfo(nuf.fk)
             Dim size = info.Length
+            ' A file of length 0 holds nothing to find, and a link has length 0 on Windows. Under
+            ' Mono device and /proc files report 0 and links (/dev/stdin, /dev/fd) the length of
+            ' their target's name: read, they never end or block.
+            If size = 0 Or (info.Attributes And FileAttributes.ReparsePoint) <> 0 Then Continue For
             Dim filelength As String
             filelength = size.ToString
             If My.Settings.scansizet = True Then
@@ -599,7 +603,7 @@ Partial Public Class Form1
                 End If
             Else
                 If nufy.ge(1) = "hkml" Then
-                    If My.Computer.Registry.LocalMachine.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                    If My.Computer.Registry.LocalMachine.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gl))
                             Invoke(New MethodInvoker(AddressOf ylabel31))
@@ -607,7 +611,7 @@ Partial Public Class Form1
                     End If
                 ElseIf nufy.ge(1) = "hku" Then
                     If Not localwhitelist.Contains("HKEY_USERS\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.Users.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                        If My.Computer.Registry.Users.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
 
                             Invoke(New MethodInvoker(AddressOf nufy.gm))
                             Invoke(New MethodInvoker(AddressOf ylabel32))
@@ -615,21 +619,21 @@ Partial Public Class Form1
                     End If
                 ElseIf nufy.ge(1) = "hkcu" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_USER\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.CurrentUser.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                        If My.Computer.Registry.CurrentUser.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gn))
                             Invoke(New MethodInvoker(AddressOf ylabel33))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcr" Then
                     If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.ClassesRoot.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                        If My.Computer.Registry.ClassesRoot.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.go))
                             Invoke(New MethodInvoker(AddressOf ylabel34))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcc" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.CurrentConfig.OpenSubKey(nufy.ge(2), True).GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                        If My.Computer.Registry.CurrentConfig.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gp))
                             Invoke(New MethodInvoker(AddressOf ylabel35))
                         End If

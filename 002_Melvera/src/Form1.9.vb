@@ -369,10 +369,10 @@ Partial Public Class Form1
     Private Sub CheckBox26_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox26.CheckedChanged
         If CheckBox26.Checked = True Then
             My.Settings.sche = True
-            ' Restarting lastautoscan when the schedule is enabled makes the first interval count
-            ' from now rather than from an older scan. CStr uses the current culture's date
-            ' format.
-            My.Settings.lastautoscan = CStr(Date.Now)
+            ' Restarting lastautoscan when the schedule is enabled by hand makes the first interval
+            ' count from now rather than from an older scan; loading the settings keeps it. CStr
+            ' uses the current culture's date format.
+            If loadset = False Then My.Settings.lastautoscan = CStr(Date.Now)
             Timer5.Start()
         Else
             My.Settings.sche = False

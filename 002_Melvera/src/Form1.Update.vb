@@ -80,7 +80,9 @@ Partial Public Class Form1
             End Try
         End If
 
-        Invoke(New MethodInvoker(AddressOf updateend))
+        ' Posted, not Invoke: under Mono, Invoke while Form1_Load still runs can run updateend on
+        ' this thread, and prepproc's windows and timers must be the UI thread's.
+        BeginInvoke(New MethodInvoker(AddressOf updateend))
     End Sub
 
     ''' <summary>

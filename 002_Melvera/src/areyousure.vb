@@ -30,8 +30,15 @@ Public Class areyousure
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Yes. Under Mono, Application.Exit inside this modal dialog does not end the run loop, the
+    ''' guards' threads keep the process alive and Environment.Exit can hang in the finalizer
+    ''' thread: the settings are saved as on a normal exit and the process ends itself.
+    ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Application.Exit()
+        My.Settings.Save()
+        Process.GetCurrentProcess.Kill()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click, Button3.Click
