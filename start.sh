@@ -6,7 +6,8 @@
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
 bin=$here/002_Melvera/src/bin/Debug/net48
-if [ ! -f "$bin/Melvera.exe" ]; then
+exe="$bin/Telvevik Personal Guard.exe"
+if [ ! -f "$exe" ]; then
     for p in 002_Melvera/src/Melvera 002_Melvera/shellfile/shellfile 002_Melvera/shellfolder/shellfolder \
              002_Melvera/xvirusstart/xvirusstart stubs/ToolStandIn/ToolStandIn; do
         dotnet build "$here/$p.vbproj" > /dev/null
@@ -20,7 +21,8 @@ mkdir -p /etc/mono/registry/ClassesRoot/folder/shell '/etc/mono/registry/Classes
 export SystemDrive="$here/drive/C:" MONO_IOMAP=all
 # The update server and the cloud scan are the vendor's: on a first start the two settings that
 # hold their addresses point at the stand-in (stubs/UpdateServer) on this machine, port $PORT.
-cfg=${XDG_DATA_HOME:-$HOME/.local/share}/Melvera/Melvera.exe_Url_$(printf 'file://%s' "$bin/Melvera.exe" | sha1sum | cut -c1-40)
+# Mono keeps them in <company>/<exe name>_Url_<SHA-1 of the exe's file URL, spaces as %20>.
+cfg="${XDG_DATA_HOME:-$HOME/.local/share}/Zenbetec/Telvevik Personal Guard.exe_Url_$(printf 'file://%s' "${exe// /%20}" | sha1sum | cut -c1-40)"
 if [ ! -f "$cfg/user.config" ]; then
     mkdir -p "$cfg"
     cat > "$cfg/user.config" <<XML
@@ -44,4 +46,7 @@ if [ ! -f "$cfg/user.config" ]; then
 </configuration>
 XML
 fi
-exec mono "$bin/Melvera.exe" "$@"
+# Mono names a process after its executable file (mono-sgen): run by a copy of mono named as the
+# program, it has the process name it has on Windows, by which the uninstaller ends it.
+cp -u "$(readlink -f "$(command -v mono)")" "${exe%.exe}"
+exec "${exe%.exe}" "$exe" "$@"

@@ -155,7 +155,7 @@ Public Class ScannerTests
                       Assert.True(p.ExitCode = 0, exe & " " & args)
                   End Sub
         Dim pe = Path.Combine(dir, "signed.exe")
-        File.Copy(Path.Combine(AppDir, "Melvera.exe"), pe)
+        File.Copy(Path.Combine(AppDir, "Telvevik Personal Guard.exe"), pe)
         run("mono", tools & "makecert.exe -r -n ""CN=Scan Test Root"" -sv root.pvk root.cer")
         run("mono", tools & "makecert.exe -n ""CN=Harmless Test Vendor, O=Harmless Test Vendor"" -iv root.pvk -ic root.cer -sv sign.pvk -eku 1.3.6.1.5.5.7.3.3 sign.cer")
         run("mono", tools & "cert2spc.exe sign.cer root.cer sign.spc")

@@ -21,7 +21,7 @@ Public Class UninstallerTests
         Dim root = Path.Combine(Path.GetTempPath(), "unintest_" & Guid.NewGuid().ToString("N"))
         Dim inst = Path.Combine(root, "inst"), home = Path.Combine(root, "home"), mreg = Path.Combine(root, "mreg")
         Dim cdrive = Path.GetPathRoot(inst)
-        Dim unin As Process = Nothing, wfilter As Process = Nothing
+        Dim unin As Process = Nothing, main As Process = Nothing
         Try
             Directory.CreateDirectory(Path.Combine(inst, "language"))
             For Each f In Directory.GetFiles(AppDir, "System.*.dll").Concat({Path.Combine(AppDir, "Unin.exe")})
@@ -34,6 +34,7 @@ Public Class UninstallerTests
             File.WriteAllText(Path.Combine(cdrive, "telvevik", "startup.xml"), "<Task/>")
             Dim appData = Path.Combine(home, ".config", "telvevik")
             Directory.CreateDirectory(Path.Combine(appData, "antivirus"))
+            ' The settings folder as .NET on Windows names it; Mono's keeps the spaces of the exe's name.
             Dim zenbetec = Path.Combine(home, ".local", "share", "Zenbetec")
             Directory.CreateDirectory(Path.Combine(zenbetec, "Telvevik_Personal_Guard.exe_Url_x", "1.0.0.0"))
             Directory.CreateDirectory(Path.Combine(zenbetec, "Other"))
@@ -43,9 +44,9 @@ Public Class UninstallerTests
             Dim uninstKey = RegKey(Path.Combine(mreg, "LocalMachine"), "Software\Microsoft\Windows\CurrentVersion\Uninstall\Telvevik Personal Guard", "DisplayName", "Telvevik Personal Guard")
             Dim fileMenu = RegKey(Path.Combine(mreg, "ClassesRoot"), "*\Shell\telvevik_context\Command", "", inst & "\shellfile.exe %1")
             Dim folderMenu = RegKey(Path.Combine(mreg, "ClassesRoot"), "Folder\Shell\telvevik_context\Command", "", inst & "\shellfolder.exe %1")
-            ' One of the product's processes, by the name the uninstaller kills.
-            File.Copy("/bin/sleep", Path.Combine(inst, "Wfilter"))
-            wfilter = Process.Start(New ProcessStartInfo(Path.Combine(inst, "Wfilter"), "60") With {.UseShellExecute = False})
+            ' The running main program, by its process name (its executable's, as start.sh gives it).
+            File.Copy("/bin/sleep", Path.Combine(inst, "Telvevik Personal Guard"))
+            main = Process.Start(New ProcessStartInfo(Path.Combine(inst, "Telvevik Personal Guard"), "60") With {.UseShellExecute = False})
 
             Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(inst, "Unin.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = inst}
             psi.EnvironmentVariables("HOME") = home
@@ -59,7 +60,7 @@ Public Class UninstallerTests
             Assert.True(WaitUntil(Function() Not Directory.Exists(appData), 60000))
             Thread.Sleep(1000)
             Assert.False(unin.HasExited)
-            Assert.True(wfilter.WaitForExit(5000))
+            Assert.True(main.WaitForExit(5000))
             Assert.False(Directory.Exists(Path.Combine(cdrive, "telvevik")))
             ' Mono writes a changed key to its file 3 s later.
             Assert.True(WaitUntil(Function() Not File.ReadAllText(Path.Combine(run, "values.xml")).Contains("Xvirusstart"), 10000))
@@ -71,7 +72,7 @@ Public Class UninstallerTests
             ' The self-delete needs Windows' cmd.exe: its start fails here and the folder stays.
             Assert.True(File.Exists(Path.Combine(inst, "viruslist.db")))
         Finally
-            For Each p In {unin, wfilter}
+            For Each p In {unin, main}
                 If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
             Next
             Directory.Delete(root, True)

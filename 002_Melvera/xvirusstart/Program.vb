@@ -5,7 +5,7 @@
 ''' </summary>
 Module Program
     Sub Main()
-        Dim start As New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Melvera.exe"), "-boot")
+        Dim start As New ProcessStartInfo(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Telvevik Personal Guard.exe"), "-boot")
         start.WindowStyle = ProcessWindowStyle.Hidden
         Process.Start(start)
     End Sub
