@@ -34,9 +34,9 @@ Public Class UninstallerTests
             File.WriteAllText(Path.Combine(cdrive, "telvevik", "startup.xml"), "<Task/>")
             Dim appData = Path.Combine(home, ".config", "telvevik")
             Directory.CreateDirectory(Path.Combine(appData, "antivirus"))
-            ' The settings folder as .NET on Windows names it; Mono's keeps the spaces of the exe's name.
+            ' The settings folder as Mono names it (.NET on Windows writes "_" for the spaces).
             Dim zenbetec = Path.Combine(home, ".local", "share", "Zenbetec")
-            Directory.CreateDirectory(Path.Combine(zenbetec, "Telvevik_Personal_Guard.exe_Url_x", "1.0.0.0"))
+            Directory.CreateDirectory(Path.Combine(zenbetec, "Telvevik Personal Guard.exe_Url_x"))
             Directory.CreateDirectory(Path.Combine(zenbetec, "Other"))
             Directory.CreateDirectory(Path.Combine(home, "Desktop"))
             File.WriteAllText(Path.Combine(home, "Desktop", "Telvevik.lnk"), "")

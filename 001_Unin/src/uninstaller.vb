@@ -184,7 +184,8 @@ lngjump:
             If Directory.Exists(userpath) Then
                 ' Only subfolders whose path contains this name are removed. Sibling folders stay.
                 For Each strTmp In Directory.GetDirectories(userpath)
-                    If strTmp.Contains("Telvevik_Personal_Guard") Then Directory.Delete(strTmp, True)
+                    ' Mono keeps the spaces of the program's name that .NET writes as "_".
+                    If strTmp.Replace(" ", "_").Contains("Telvevik_Personal_Guard") Then Directory.Delete(strTmp, True)
                 Next
             End If
         Catch ex As Exception
