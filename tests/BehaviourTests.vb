@@ -107,7 +107,9 @@ Public Class BehaviourTests
     ''' <summary>
     ''' The guard has asked for an alert on the program at p (a smart alert adds p to behdb just
     ''' before, the hidden-file alert sets startupalertb): the program is ended and the file made a
-    ''' Windows executable, then the UI thread shows the alert.
+    ''' Windows executable, then the UI thread shows the alert. startupalertb is set for other
+    ''' alerts too (and, past an error, for none): then no hidden-file alert for p comes once the
+    ''' guard has looked at the processes again, and Raised gives Nothing.
     ''' </summary>
     Private Function Raised(f As Melvera.Form1, p As String, Optional hidden As Boolean = False) As Melvera.hidalert
         ' While p is not in behdb a pending alert is another program's, which the UI may show.
@@ -122,7 +124,8 @@ Public Class BehaviourTests
             pr.WaitForExit()
         Next
         File.WriteAllText(p, "MZ test " & Guid.NewGuid.ToString)
-        Assert.True(WaitUntil(Function() Alert(Of Melvera.hidalert)(p) IsNot Nothing), "no hidalert shown")
+        Dim n = Process.GetProcesses.Length
+        Assert.True(WaitUntil(Function() Alert(Of Melvera.hidalert)(p) IsNot Nothing OrElse hidden AndAlso CStr(GetF(f, "processcount")) = CStr(n)), "no hidalert shown")
         Return Alert(Of Melvera.hidalert)(p)
     End Function
 
@@ -139,8 +142,16 @@ Public Class BehaviourTests
                   ' Only the hidden-file alert: the smart alert of another new program would look
                   ' the same to Raised.
                   S.bgsmart = False
-                  Dim p = Run(Make(".hidden" & Now.Ticks))
-                  Dim a = Raised(f, p, True)
+                  Dim p As String, a As Melvera.hidalert = Nothing
+                  For i = 1 To 5
+                      f.startupalertb = False
+                      p = Run(Make(".hidden" & Now.Ticks))
+                      a = Raised(f, p, True)
+                      If a IsNot Nothing Then Exit For
+                  Next
+                  Assert.NotNull(a)
+                  ' The alert slides up and stops on the screen.
+                  Assert.True(WaitUntil(Function() Not a.Timer1.Enabled AndAlso a.Top >= 0))
                   Assert.Equal("Behavior: Hidden File", a.Label3.Text)
                   Assert.Equal(p, a.TextBox1.Text)
                   a.Button2.PerformClick()
@@ -225,10 +236,23 @@ Public Class BehaviourTests
               End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Deletes a value of HKCU Run, or adds one as another program does: in the file Mono keeps the
+    ''' key's values in, which a process reads again only after it closed the key (no key of this
+    ''' process is opened here, which would do that for the guard).
+    ''' </summary>
     Private Shared Sub SetRun(name As String, data As String)
-        Using k = Registry.CurrentUser.CreateSubKey(RunKey)
-            If data Is Nothing Then k.DeleteValue(name, False) Else k.SetValue(name, data)
-        End Using
+        If data Is Nothing Then
+            Using k = Registry.CurrentUser.CreateSubKey(RunKey)
+                k.DeleteValue(name, False)
+            End Using
+            Return
+        End If
+        Dim f = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono/registry/CurrentUser", RunKey.ToLowerInvariant.Replace("\", "/"), "values.xml")
+        Directory.CreateDirectory(Path.GetDirectoryName(f))
+        Dim x = If(File.Exists(f), Xml.Linq.XElement.Load(f), New Xml.Linq.XElement("values"))
+        x.Add(New Xml.Linq.XElement("value", New Xml.Linq.XAttribute("name", name), New Xml.Linq.XAttribute("type", "string"), data))
+        File.WriteAllText(f, x.ToString)
     End Sub
 
     Private Shared Function GetRun(name As String) As Object
@@ -242,6 +266,10 @@ Public Class BehaviourTests
         Guard(Sub(f)
                   Dim kept = "behkeep" & Now.Ticks, gone = "behgone" & Now.Ticks
                   Try
+                      ' Two rounds of the guard (each new process starts one): it has looked at
+                      ' the key before the values come.
+                      Run("/bin/sleep") : Run("/bin/sleep")
+                      WaitUntil(Function() CStr(GetF(f, "processcount")) = CStr(Process.GetProcesses.Length), 6000)
                       SetRun(kept, "/opt/kept.exe /silent")
                       Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/kept.exe /silent") IsNot Nothing))
                       Dim a = Alert(Of Melvera.startalert)("/opt/kept.exe /silent")

@@ -209,8 +209,8 @@ Partial Public Class Form1
                                     End If
                                 Next
                                 i = 0
-                                Run.Close()
                             End If
+                            Run.Close()
                         End If
 #End Region
 #Region "HKEY_CURRENT_USER1"
@@ -261,8 +261,8 @@ Partial Public Class Form1
                                     End If
                                 Next
                                 i = 0
-                                Run1.Close()
                             End If
+                            Run1.Close()
                         End If
 #End Region
 #Region "HKEY_LOCAL_MACHINE2"
@@ -313,8 +313,8 @@ Partial Public Class Form1
                                     End If
                                 Next
                                 i = 0
-                                RunOnce.Close()
                             End If
+                            RunOnce.Close()
                         End If
 #End Region
 #Region "HKEY_CURRENT_USER2"
@@ -365,8 +365,8 @@ Partial Public Class Form1
                                     End If
                                 Next
                                 i = 0
-                                RunOnce1.Close()
                             End If
+                            RunOnce1.Close()
                         End If
 #End Region
                     End If

@@ -103,9 +103,9 @@ Public Class hidalert
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
         Me._y = Me._y - 2
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, Me._y)
-        ' The stop test is an exact match, so the slide distance must be a multiple of the step of
-        ' 2. A 250-pixel-high form starting at the working-area bottom stops after 125 ticks.
-        If Me._y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        ' The form stops once it has risen to its full height, e.g. a 250-pixel-high form starting
+        ' at the working-area bottom stops after 125 ticks.
+        If Me._y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             If My.MySettings.Default.bgsound = True Then
                 ' The sound plays only when the setting is on and the file still exists.
                 If System.IO.File.Exists(Label1.Text) = True Then

@@ -84,13 +84,13 @@ Public Class scriptalert
         Next
     End Sub
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        ' The window rises 2 pixels per tick. It stops only when y exactly equals the docked
+        ' The window rises 2 pixels per tick. It stops once y reaches or passes the docked
         ' position. For example, with a working area 1040 high and a form 258 high, it stops at y
         ' = 782 after 129 ticks.
         y = y - 2
         Me.Location = New Point(Screen.PrimaryScreen.WorkingArea.Width - Me.Width, y)
 
-        If y = Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
+        If y <= Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then
             ' The alert sound needs the setting enabled and the detected file still on disk.
             If My.Settings.bgsound = True Then
                 If File.Exists(Label1.Text) Then
