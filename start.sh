@@ -17,7 +17,10 @@ cd "$here/drive"
 ln -sfn 'C:\' C:
 # Keys every Windows has, under which the Explorer menu entries go (Mono's registry).
 mkdir -p /etc/mono/registry/ClassesRoot/folder/shell '/etc/mono/registry/ClassesRoot/*/shell' 2> /dev/null || true
-export SystemDrive="$here/drive/C:" MONO_IOMAP=all
+# Regedit's own key, made on its first run, where Open File Path sets the key regedit opens at.
+mkdir -p "$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/applets/regedit"
+# The Windows programs the code starts by name have stand-ins in stubs/windows.
+export PATH="$here/stubs/windows:$PATH" SystemDrive="$here/drive/C:" MONO_IOMAP=all
 # The update server and the cloud scan are the vendor's: on a first start the two settings that
 # hold their addresses point at the stand-in (stubs/UpdateServer) on this machine, port $PORT.
 cfg=${XDG_DATA_HOME:-$HOME/.local/share}/Melvera/Melvera.exe_Url_$(printf 'file://%s' "$bin/Melvera.exe" | sha1sum | cut -c1-40)

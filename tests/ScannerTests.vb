@@ -317,7 +317,7 @@ Public Class ScannerTests
         Assert.Equal({d}, Custom().Keys.ToArray())
     End Sub
 
-    ''' <summary>The list's context menu acts on the selected items. Open File Path starts explorer/regedit and Report False Positive a browser: not here.</summary>
+    ''' <summary>The list's context menu acts on the selected items. Open File Path (explorer/regedit) and Report False Positive (a browser) are not taken.</summary>
     <Fact>
     Public Sub ThreatListContextMenuActsOnTheSelectedItems()
         Dim a = MakeFile("a.bin", "harmless ctx a"), b = MakeFile("b.bin", "harmless ctx b"), c = MakeFile("c.bin", "harmless ctx c")

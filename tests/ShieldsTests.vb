@@ -140,20 +140,26 @@ Public Class ShieldsTests
     End Sub
 
     <Fact>
-    Public Sub StartWithWindowsWritesTheLogonTaskForXvirusstart()
+    Public Sub StartWithWindowsRegistersTheLogonTaskForXvirusstart()
         Dim f = MainForm()
         Dim xml = CStr(GetF(f, "cdrive")) & "telvevik\startup.xml"
+        ' Where SchTasks' stand-in keeps the registered task.
+        Dim task = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Tasks", "Telvevik startup")
         If File.Exists(xml) Then File.Delete(xml)
+        If File.Exists(task) Then File.Delete(task)
         Try
             f.CheckBox1.Checked = True
             Assert.True(Settings.startup)
             Assert.True(File.Exists(xml))
             Assert.Contains(Application.StartupPath & "\xvirusstart.exe", File.ReadAllText(xml))
+            ' Shell does not wait for SchTasks.
+            Assert.True(WaitUntil(Function() File.Exists(task)))
         Finally
             f.CheckBox1.Checked = False
             If File.Exists(xml) Then File.Delete(xml)
         End Try
         Assert.False(Settings.startup)
+        Assert.True(WaitUntil(Function() Not File.Exists(task)))
     End Sub
 
     <Fact>

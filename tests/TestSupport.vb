@@ -113,6 +113,8 @@ Public Module TestSupport
             Environment.CurrentDirectory = AppDir
             Process.Start(New ProcessStartInfo("/bin/sh", "-c ""mkdir -p 'C:\' && ln -sfn 'C:\' C:""") With {.UseShellExecute = False, .WorkingDirectory = AppDir}).WaitForExit()
             Environment.SetEnvironmentVariable("SystemDrive", DriveDir)
+            ' The Windows programs the code starts by name: their stand-ins, as in start.sh.
+            Environment.SetEnvironmentVariable("PATH", Path.GetFullPath(Path.Combine(AppDir, "../../../../stubs/windows")) & ":" & Environment.GetEnvironmentVariable("PATH"))
             ' Keys every Windows has, which the Explorer menu entries go under.
             Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("Folder\Shell").Close()
             Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("*\Shell").Close()
