@@ -42,9 +42,12 @@ Public Class BehaviourTests
         Try
             body(f)
         Finally
+            ' Each ended before the next test: the guard looks again only when the number of
+            ' processes changes, so one leaving later could hide that test's new program.
             For Each p In started
                 Try
                     If Not p.HasExited Then p.Kill()
+                    p.WaitForExit()
                 Catch
                 End Try
             Next
