@@ -33,12 +33,13 @@ Partial Public Class Form1
         updfailed = False
         updcancel = False
         upderror = erroroccurred
-        ' Started from Form1_Load, the window may not exist yet; Invoke runs on the UI thread only
-        ' once it does.
+        ' Started from Form1_Load, the window may not exist yet; a call reaches the UI thread only
+        ' once it does. Posted, as at the end: under Mono, Invoke while Form1_Load still runs
+        ' started Timer3 on this thread, where it never ticks.
         Do Until IsHandleCreated
             Thread.Sleep(50)
         Loop
-        Invoke(New MethodInvoker(AddressOf Timer3.Start))
+        BeginInvoke(New MethodInvoker(AddressOf Timer3.Start))
 
         Try
             Dim server As String = My.Settings.updateserver
