@@ -50,6 +50,7 @@ if [ ! -f "$cfg/user.config" ]; then
 XML
 fi
 # Mono names a process after its executable file (mono-sgen): run by a copy of mono named as the
-# program, it has the process name it has on Windows, by which the uninstaller ends it.
+# program, it has the process name it has on Windows, by which the uninstaller ends it; so has
+# the program that another program of its folder starts (RUN=xvirusstart.exe: the logon task's).
 cp -u "$(readlink -f "$(command -v mono)")" "${exe%.exe}"
-exec "${exe%.exe}" "$exe" "$@"
+exec "${exe%.exe}" "$bin/${RUN:-${exe##*/}}" "$@"

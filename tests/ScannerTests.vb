@@ -229,6 +229,54 @@ Public Class ScannerTests
     End Sub
 
     ''' <summary>
+    ''' Whitelist Selected of a value holds when the whitelist is read again at the next start;
+    ''' Quarantine Selected of a value (data with "\" and quotes) is brought back by History's
+    ''' Restore, through reg.exe import of its .reg backup into Mono's registry files.
+    ''' </summary>
+    <Fact>
+    Public Sub RegistryValueWhitelistHoldsAfterARestartAndItsQuarantineRestores()
+        Dim sub1 = "Software\MelveraScanTest" & Guid.NewGuid.ToString("N"), data = "C:\Tools\a ""b"".exe"
+        Using k = Registry.CurrentUser.CreateSubKey(sub1)
+            k.SetValue("Run", data)
+            k.SetValue("Other", data)
+        End Using
+        cleanup.Add(Sub() Registry.CurrentUser.DeleteSubKeyTree(sub1, False))
+        cleanup.Add(Sub() F.localwhitelist.Remove("HKEY_CURRENT_USER\" & sub1 & "\Other"))
+        Dbs(reg:={"x|hkcu|" & sub1 & "|Run|" & data, "x|hkcu|" & sub1 & "|Other|" & data})
+        CallM(F, "Button23_Click", F.Button23, EventArgs.Empty)
+        WaitScanEnd()
+        Dim run = "HKEY_CURRENT_USER\" & sub1 & "|Run|" & data
+        Assert.Equal(2, Found().Count)
+        Using AutoClose()
+            Check("HKEY_CURRENT_USER\" & sub1 & "|Other|" & data)
+            F.Button24.PerformClick()          ' Whitelist Selected
+            Check(run)
+            F.Button13.PerformClick()          ' Quarantine Selected
+        End Using
+        CallM(F, "loadwhitelist")
+        CallM(F, "Button23_Click", F.Button23, EventArgs.Empty)
+        WaitScanEnd()
+        Assert.Empty(Found())
+
+        ' Mono writes the key's file 3 s after the delete; the user restores later.
+        Dim values = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono/registry/CurrentUser", sub1.ToLowerInvariant.Replace("\", "/"), "values.xml")
+        Assert.True(WaitUntil(Function() Not File.ReadAllText(values).Contains("""Run""")))
+        Dim history = Melvera.My.MyProject.Forms.quarantine
+        history.Show()
+        Try
+            history.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "HKEY_CURRENT_USER\" & sub1 & "\Run").Selected = True
+            Using AutoClose()
+                history.Button2.PerformClick()     ' Restore
+            End Using
+            Assert.DoesNotContain(history.ListView1.Items.Cast(Of ListViewItem), Function(i) i.Text.Contains(sub1))
+        Finally
+            history.Close()
+        End Try
+        Dim restored = Xml.Linq.XElement.Load(values).Elements("value").Where(Function(v) CStr(v.Attribute("name")) = "Run").Select(Function(v) v.Value)
+        Assert.Equal({data}, restored.ToArray)
+    End Sub
+
+    ''' <summary>
     ''' Full scan: every ready drive through foo, to its end. Under Linux the drives are "/" and its
     ''' mounts, with /proc and /dev files that never end when read.
     ''' </summary>

@@ -192,6 +192,27 @@ Public Class ShieldsTests
         End Try
     End Sub
 
+    ''' <summary>The Logs tile opens the logs folder in Explorer: here an explorer.exe first on PATH that keeps what it was given.</summary>
+    <Fact>
+    Public Sub LogsTileOpensTheLogsFolderInExplorer()
+        Dim f = MainForm()
+        Dim dir = NewFolder(), path0 = Environment.GetEnvironmentVariable("PATH")
+        File.WriteAllText(Path.Combine(dir, "explorer.exe"), "#!/bin/sh" & vbLf & "printf %s ""$*"" > ""$0.args""" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(dir, "explorer.exe")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & path0)
+        Dim seen As New List(Of String)
+        Try
+            Using AutoClose(seen)
+                CallM(f, "LogsTile_Click", f.Panel25, EventArgs.Empty)
+                Assert.True(WaitUntil(Function() File.Exists(Path.Combine(dir, "explorer.exe.args"))))
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path0)
+        End Try
+        Assert.Empty(seen)
+        Assert.Equal(AppDir & "\logs", File.ReadAllText(Path.Combine(dir, "explorer.exe.args")))
+    End Sub
+
     <Fact>
     Public Sub SettingsButtonOpensTheSettingsTab()
         Dim f = MainForm()

@@ -1,3 +1,4 @@
+Imports System.Runtime.InteropServices
 Imports Melvera
 
 ''' <summary>The main window: start, language, settings and their defaults, window handling.</summary>
@@ -110,6 +111,11 @@ Public Class StartTests
         Assert.True(f.Visible)
         ' Form1_Load's work ran once: the languages are not listed again.
         Assert.Equal(languages, f.ComboBox1.Items.Count)
+        ' The rebuilt window stacks the pages, and the controls of a page, as their order says.
+        For Each parent As Control In {f, f.toolboxtab}
+            Dim shown = parent.Controls.Cast(Of Control).Where(Function(c) c.Visible).ToArray
+            Assert.Equal(shown.Select(Function(c) c.Name), XStack(parent, shown).Select(Function(c) c.Name))
+        Next
         f.Location = New Point(100, 100)
         Cursor.Position = New Point(150, 110)
         CallM(f, "FormMenu_MouseDown", f, New MouseEventArgs(MouseButtons.Left, 1, 50, 10, 0))
@@ -118,6 +124,42 @@ Public Class StartTests
         CallM(f, "FormMenu_MouseUp", f, New MouseEventArgs(MouseButtons.Left, 1, 50, 10, 0))
         Assert.Equal(New Point(200, 150), f.Location)
     End Sub
+
+    <DllImport("libX11")>
+    Private Shared Function XOpenDisplay(name As IntPtr) As IntPtr
+    End Function
+    <DllImport("libX11")>
+    Private Shared Function XCloseDisplay(display As IntPtr) As Integer
+    End Function
+    <DllImport("libX11")>
+    Private Shared Function XQueryTree(display As IntPtr, w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef children As IntPtr, ByRef count As Integer) As Integer
+    End Function
+
+    ''' <summary>
+    ''' The X windows under w, bottom first, and the window w lies in. Under Mono a control's Handle
+    ''' is its client window, which lies in the control's outer window.
+    ''' </summary>
+    Private Shared Function Tree(display As IntPtr, w As IntPtr, ByRef outer As IntPtr) As IntPtr()
+        Dim root, list As IntPtr, count As Integer
+        XQueryTree(display, w, root, outer, list, count)
+        Dim windows(count - 1) As IntPtr
+        If count > 0 Then Marshal.Copy(list, windows, 0, count)
+        Return windows
+    End Function
+
+    ''' <summary>The controls as the X server stacks their windows in parent, top first: what the user sees.</summary>
+    Private Shared Function XStack(parent As Control, controls() As Control) As Control()
+        Dim display = XOpenDisplay(IntPtr.Zero), outer As IntPtr
+        Try
+            Dim byWindow = controls.ToDictionary(Function(c)
+                                                     Tree(display, c.Handle, outer)
+                                                     Return outer
+                                                 End Function)
+            Return Tree(display, parent.Handle, outer).Reverse.Where(Function(w) byWindow.ContainsKey(w)).Select(Function(w) byWindow(w)).ToArray
+        Finally
+            XCloseDisplay(display)
+        End Try
+    End Function
 
     <Fact>
     Public Sub MissingDatabaseAsksForAnUpdate()

@@ -11,6 +11,21 @@ Partial Public Class Form1
     ''' <summary>Under Mono a rebuilt window (ShowInTaskbar) raises Load again: the start runs once.</summary>
     Dim loadstarted As Boolean
 
+    ''' <summary>
+    ''' Under Mono the rebuilt window stacks its child windows in reverse order: once it is rebuilt,
+    ''' each control is brought to the front again from the last to the first, as on a normal start.
+    ''' </summary>
+    Private Sub Form1_HandleCreated(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
+        If loadstarted Then BeginInvoke(New MethodInvoker(Sub() restack(Me)))
+    End Sub
+
+    Private Sub restack(parent As Control)
+        For Each c As Control In parent.Controls.Cast(Of Control).Reverse.ToList
+            c.BringToFront()
+            restack(c)
+        Next
+    End Sub
+
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If loadstarted Then Exit Sub
         loadstarted = True

@@ -112,13 +112,12 @@ Partial Public Class Form1
                         ' executable.
                         Dim objWriter As New System.IO.StreamWriter(Application.StartupPath & "\localwhitelist.db", True)
                         If ListView1.Items(i).SubItems(1).Text = "Registry.Value" Then
-                            ' In memory, a registry value is stored as "key\valuename", but the
-                            ' file gets the raw "key|valuename" text. For example,
-                            ' "HKEY_CURRENT_USER\Software\Run|Foo" becomes
-                            ' "HKEY_CURRENT_USER\Software\Run\Foo" in the list. Any exception here
+                            ' A registry value is stored as "key\valuename", in memory and in the
+                            ' file. For example, "HKEY_CURRENT_USER\Software\Run|Foo" becomes
+                            ' "HKEY_CURRENT_USER\Software\Run\Foo". Any exception here
                             ' is swallowed, and the item is still removed from the view below.
                             localwhitelist.Add(ListView1.Items(i).Text.Split("|")(0) & "\" & ListView1.Items(i).Text.Split("|")(1))
-                            objWriter.WriteLine(ListView1.Items(i).Text)
+                            objWriter.WriteLine(ListView1.Items(i).Text.Split("|")(0) & "\" & ListView1.Items(i).Text.Split("|")(1))
                             objWriter.Close()
                         Else
                             localwhitelist.Add(ListView1.Items(i).Text)

@@ -44,13 +44,13 @@ Partial Public Class Form1
                         Dim logfile2 As StreamWriter = New StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
                         logfile2.WriteLine(userfriendlyname)
                         logfile2.Close()
-                        ' The value data is written into the .reg file exactly as it appears in
-                        ' the list item.
+                        ' The value data is written into the .reg file as a quoted string, with
+                        ' "\" and quotes escaped, the form reg import reads back.
                         filename = "Windows Registry Editor Version 5.00" & vbNewLine &
                                    vbNewLine &
                                    "[" & split(0) & "\" & split(1) & "]" &
                                    vbNewLine &
-                                   """" & split(2) & """" & "=" & split(3)
+                                   """" & split(2) & """" & "=" & """" & split(3).Replace("\", "\\").Replace("""", "\""") & """"
                         Dim wr As New StreamWriter(backupkeyname & ".reg", True)
                         wr.WriteLine(filename)
                         wr.Close()
@@ -169,10 +169,10 @@ Partial Public Class Form1
             Dim logfile As StreamWriter = New StreamWriter(Application.StartupPath & "\localwhitelist.db", True)
             For Each selecteditem As ListViewItem In ListView1.SelectedItems
                 If selecteditem.SubItems(1).Text = "Registry.Value" Then
-                    ' For values, the in-memory entry is the key path joined to the value name, as
-                    ' in "HKEY_CURRENT_USER\Software\X\Run". The file receives the full item text.
+                    ' For values, the entry is the key path joined to the value name, as in
+                    ' "HKEY_CURRENT_USER\Software\X\Run", in memory and in the file.
                     localwhitelist.Add(selecteditem.Text.Split("|"c)(0) & "\" & selecteditem.Text.Split("|"c)(1))
-                    logfile.WriteLine(selecteditem.Text)
+                    logfile.WriteLine(selecteditem.Text.Split("|"c)(0) & "\" & selecteditem.Text.Split("|"c)(1))
                     ListView1.Items.Remove(selecteditem)
                 ElseIf selecteditem.SubItems(1).Text = "Registry.Key" Then
                     localwhitelist.Add(selecteditem.Text)

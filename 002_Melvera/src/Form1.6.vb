@@ -415,7 +415,7 @@ Partial Public Class Form1
 
 
         Next
-        Timer1.Stop()
+        Invoke(New MethodInvoker(AddressOf Timer1.Stop))
         Invoke(New MethodInvoker(AddressOf ylabel16))
         Invoke(New MethodInvoker(AddressOf ylabel17))
         Invoke(New MethodInvoker(AddressOf ylabel18))

@@ -179,11 +179,11 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' The Logs tile opens the logs folder that Form1_Load creates and the scan and update logs
-    ''' are written to.
+    ''' are written to, in Explorer (quoted: Mono's Process.Start takes an unquoted "\" as an escape).
     ''' </summary>
     Private Sub LogsTile_Click(sender As Object, e As EventArgs) Handles Panel25.Click, Label25.Click, PictureBox12.Click
         Try
-            Process.Start(Application.StartupPath & "\logs")
+            Process.Start("explorer.exe", """" & Application.StartupPath & "\logs""")
         Catch ex As Exception
             MsgBox(erroroccurred, MsgBoxStyle.Critical)
         End Try
