@@ -200,7 +200,7 @@ Public Class ScannerTests
     ''' <summary>The registry scan (part of quick and full scans) in Mono's registry; Remove Selected deletes both.</summary>
     <Fact>
     Public Sub RegistryScanFindsAListedKeyAndValue()
-        Dim sub1 = "Software\MelveraScanTest"
+        Dim sub1 = "Software\MelveraScanTest" & Guid.NewGuid.ToString("N")
         Using k = Registry.CurrentUser.CreateSubKey(sub1)
             k.SetValue("Run", "harmless.exe")
             k.SetValue("Other", "harmless.exe")

@@ -107,6 +107,11 @@ Public Module TestSupport
     ''' </summary>
     Public Function MainForm() As Melvera.Form1
         If Not _shown Then
+            ' The program's folders in the profile (AppData: the right-click scan's hand-over
+            ' file; LocalAppData: the settings, the logon task) are the tests' own, apart from
+            ' another copy of the program that runs here.
+            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(AppDir, "profile", "config"))
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(AppDir, "profile", "data"))
             ' The Designer watches C:\ and prepproc watches %SystemDrive%\: under Mono a folder
             ' named "C:\" in the working folder stands in for the drive, as in start.sh; "C:" links
             ' to it for the paths that MONO_IOMAP turns into "C:/".
@@ -129,7 +134,16 @@ Public Module TestSupport
             For Each db In {"viruslist.db", "dailylist.db", "heurlist.db", "whitelist.db", "dailywl.db", "reglist.db", "malvendor.db"}
                 If Not File.Exists(Path.Combine(AppDir, db)) Then WriteDb(db)
             Next
-            Melvera.My.MyProject.Forms.Form1.Show()
+            Try
+                Melvera.My.MyProject.Forms.Form1.Show()
+            Catch ex As InvalidOperationException
+                ' The display could not be opened: what its X server left, to see why.
+                Dim n = (Environment.GetEnvironmentVariable("DISPLAY") & "").TrimStart(":"c).Split("."c)(0)
+                Dim lock = If(File.Exists("/tmp/.X" & n & "-lock"), File.ReadAllText("/tmp/.X" & n & "-lock").Trim, "")
+                Throw New InvalidOperationException("DISPLAY=" & Environment.GetEnvironmentVariable("DISPLAY") & " XAUTHORITY=" & Environment.GetEnvironmentVariable("XAUTHORITY") &
+                    " (present: " & File.Exists(Environment.GetEnvironmentVariable("XAUTHORITY") & "") & "), socket present: " & File.Exists("/tmp/.X11-unix/X" & n) &
+                    ", lock of process: " & If(lock = "", "none", lock & If(Directory.Exists("/proc/" & lock), " (running)", " (gone)")), ex)
+            End Try
             _shown = True
             ' Mono waits at exit for the program's guard threads, which never end; the runner's
             ' exit code is kept and the process ends at once.
