@@ -142,7 +142,7 @@ Public Class ScannerTests
     ''' <summary>
     ''' A PE file signed by a certificate whose subject matches malvendor.db. checkfile needs the
     ''' chain to verify: under Mono that needs the test root in the user's BTLS trust folder
-    ''' (~/.config/.mono/new-certs/Trust), which the test puts there and removes again. The file
+    ''' (AppData/.mono/new-certs/Trust), which the test puts there and removes again. The file
     ''' is made with Mono's makecert, cert2spc and signcode, and openssl names the root's file.
     ''' </summary>
     <Fact>
@@ -163,7 +163,7 @@ Public Class ScannerTests
         run("openssl", "x509 -inform DER -in root.cer -out root.pem")
         Dim p2 = Process.Start(New ProcessStartInfo("openssl", "x509 -in root.pem -noout -subject_hash") With {.WorkingDirectory = dir, .UseShellExecute = False, .RedirectStandardOutput = True})
         Dim hash = p2.StandardOutput.ReadToEnd().Trim()
-        Dim trust = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".config/.mono/new-certs/Trust")
+        Dim trust = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ".mono/new-certs/Trust")
         Directory.CreateDirectory(trust)
         Dim rootFile = Path.Combine(trust, hash & ".0")
         File.Copy(Path.Combine(dir, "root.pem"), rootFile, True)

@@ -134,16 +134,7 @@ Public Module TestSupport
             For Each db In {"viruslist.db", "dailylist.db", "heurlist.db", "whitelist.db", "dailywl.db", "reglist.db", "malvendor.db"}
                 If Not File.Exists(Path.Combine(AppDir, db)) Then WriteDb(db)
             Next
-            Try
-                Melvera.My.MyProject.Forms.Form1.Show()
-            Catch ex As InvalidOperationException
-                ' The display could not be opened: what its X server left, to see why.
-                Dim n = (Environment.GetEnvironmentVariable("DISPLAY") & "").TrimStart(":"c).Split("."c)(0)
-                Dim lock = If(File.Exists("/tmp/.X" & n & "-lock"), File.ReadAllText("/tmp/.X" & n & "-lock").Trim, "")
-                Throw New InvalidOperationException("DISPLAY=" & Environment.GetEnvironmentVariable("DISPLAY") & " XAUTHORITY=" & Environment.GetEnvironmentVariable("XAUTHORITY") &
-                    " (present: " & File.Exists(Environment.GetEnvironmentVariable("XAUTHORITY") & "") & "), socket present: " & File.Exists("/tmp/.X11-unix/X" & n) &
-                    ", lock of process: " & If(lock = "", "none", lock & If(Directory.Exists("/proc/" & lock), " (running)", " (gone)")), ex)
-            End Try
+            Melvera.My.MyProject.Forms.Form1.Show()
             _shown = True
             ' Mono waits at exit for the program's guard threads, which never end; the runner's
             ' exit code is kept and the process ends at once.
