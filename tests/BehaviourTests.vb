@@ -94,6 +94,22 @@ Public Class BehaviourTests
         End Using
     End Function
 
+    ''' <summary>
+    ''' condition, which every 3 s also starts a sleep of the test's own: the guard looks at the
+    ''' processes again only when their number changes, so another program that ends as the test's
+    ''' starts would hide it.
+    ''' </summary>
+    Private Function Nudged(condition As Func(Of Boolean)) As Func(Of Boolean)
+        Dim sw = Stopwatch.StartNew()
+        Return Function()
+                   If sw.ElapsedMilliseconds > 3000 Then
+                       sw.Restart()
+                       started.Add(Process.Start("/bin/sleep", "60"))
+                   End If
+                   Return condition()
+               End Function
+    End Function
+
     ''' <summary>Waits without letting the UI thread run, so an alert asked for stays pending.</summary>
     Private Shared Function Hold(condition As Func(Of Boolean), Optional ms As Integer = 20000) As Boolean
         Dim sw = Stopwatch.StartNew()
@@ -116,12 +132,12 @@ Public Class BehaviourTests
     ''' </summary>
     Private Function Raised(f As Melvera.Form1, p As String, Optional hidden As Boolean = False) As Melvera.hidalert
         ' While p is not in behdb a pending alert is another program's, which the UI may show.
-        Assert.True(Hold(Function()
-                             If hidden Then Return f.startupalertb
-                             If Listed(f, "behdb", p) Then Return True
-                             If f.startupalertb Then Application.DoEvents()
-                             Return False
-                         End Function), "the guard raised no alert")
+        Assert.True(Hold(Nudged(Function()
+                                    If hidden Then Return f.startupalertb
+                                    If Listed(f, "behdb", p) Then Return True
+                                    If f.startupalertb Then Application.DoEvents()
+                                    Return False
+                                End Function)), "the guard raised no alert")
         For Each pr In started
             If Not pr.HasExited Then pr.Kill()
             pr.WaitForExit()
@@ -210,7 +226,7 @@ Public Class BehaviourTests
                   Dim p = Make("good" & Now.Ticks)
                   File.WriteAllText(Path.Combine(Dir, "cloud.txt"), HashOf(p) & ",5,1")
                   Run(p)
-                  Assert.True(WaitUntil(Function() Listed(f, "behdb", p)))
+                  Assert.True(WaitUntil(Nudged(Function() Listed(f, "behdb", p))))
                   Assert.True(Listed(f, "whitelist", p))
               End Sub)
     End Sub
@@ -221,7 +237,7 @@ Public Class BehaviourTests
                   Dim p = Make(".trusted" & Now.Ticks)
                   DirectCast(GetF(f, "whitelist"), List(Of String)).Add(HashOf(p))
                   Run(p)
-                  Assert.True(WaitUntil(Function() Listed(f, "localwhitelist", p)))
+                  Assert.True(WaitUntil(Nudged(Function() Listed(f, "localwhitelist", p))))
               End Sub)
     End Sub
 
@@ -236,7 +252,7 @@ Public Class BehaviourTests
                   Dim taken = False
                   For i = 1 To 5
                       Dim p = Run(Make(".game" & Now.Ticks))
-                      taken = Hold(Function() Listed(f, "behdb", p), 6000)
+                      taken = Hold(Nudged(Function() Listed(f, "behdb", p)), 6000)
                       If taken Then Exit For
                       Pump(500)
                   Next
