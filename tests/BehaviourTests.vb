@@ -1,3 +1,4 @@
+Imports System.Runtime.InteropServices
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Threading
@@ -123,21 +124,44 @@ Public Class BehaviourTests
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(a) Not a.IsDisposed AndAlso (label1 Is Nothing OrElse a.Controls.Find("Label1", True).Cast(Of Control).Any(Function(l) l.Text = label1)))
     End Function
 
+    <DllImport("libc")>
+    Private Shared Function inotify_init1(flags As Integer) As Integer
+    End Function
+    <DllImport("libc")>
+    Private Shared Function inotify_add_watch(fd As Integer, path As String, mask As UInteger) As Integer
+    End Function
+    <DllImport("libc", EntryPoint:="read")>
+    Private Shared Function readfd(fd As Integer, buffer As Byte(), count As IntPtr) As IntPtr
+    End Function
+    <DllImport("libc", EntryPoint:="close")>
+    Private Shared Function closefd(fd As Integer) As Integer
+    End Function
+
     ''' <summary>
-    ''' The guard has asked for an alert on the program at p (a smart alert adds p to behdb just
-    ''' before, the hidden-file alert sets startupalertb): the program is ended and the file made a
-    ''' Windows executable, then the UI thread shows the alert. startupalertb is set for other
-    ''' alerts too (and, past an error, for none): then no hidden-file alert for p comes once the
-    ''' guard has looked at the processes again, and Raised gives Nothing.
+    ''' The guard has asked for an alert on the program at p: a smart alert adds p to behdb just
+    ''' before, the hidden-file alert comes right after the guard has opened p's file to hash it
+    ''' (inotify tells), and sets startupalertb. An alert asked for before is another program's,
+    ''' which the UI may show. Then the program is ended and the file made a Windows executable,
+    ''' and the UI thread shows the alert. Past an error the guard asks for none: then no
+    ''' hidden-file alert for p comes once the guard has looked at the processes again, and Raised
+    ''' gives Nothing.
     ''' </summary>
     Private Function Raised(f As Melvera.Form1, p As String, Optional hidden As Boolean = False) As Melvera.hidalert
-        ' While p is not in behdb a pending alert is another program's, which the UI may show.
-        Assert.True(Hold(Nudged(Function()
-                                    If hidden Then Return f.startupalertb
-                                    If Listed(f, "behdb", p) Then Return True
-                                    If f.startupalertb Then Application.DoEvents()
-                                    Return False
-                                End Function)), "the guard raised no alert")
+        ' IN_NONBLOCK, IN_OPEN: p was started before the watch, so an open is the guard's.
+        Dim watch = inotify_init1(&H800), events(4095) As Byte, opened As Boolean
+        inotify_add_watch(watch, p, &H20UI)
+        Try
+            Assert.True(Hold(Nudged(Function()
+                                        opened = opened OrElse readfd(watch, events, New IntPtr(events.Length)).ToInt64 > 0
+                                        If If(hidden, opened AndAlso f.startupalertb, Listed(f, "behdb", p)) Then Return True
+                                        If f.startupalertb Then Application.DoEvents()
+                                        Return False
+                                    End Function)), "the guard raised no alert")
+        Finally
+            closefd(watch)
+        End Try
+        ' The guard reads the running program's path for the alert after it set those: it ends after.
+        Thread.Sleep(200)
         For Each pr In started
             If Not pr.HasExited Then pr.Kill()
             pr.WaitForExit()
