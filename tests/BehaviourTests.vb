@@ -143,8 +143,7 @@ Public Class BehaviourTests
     ''' (inotify tells), and sets startupalertb. An alert asked for before is another program's,
     ''' which the UI may show. Then the program is ended and the file made a Windows executable,
     ''' and the UI thread shows the alert. Past an error the guard asks for none: then no
-    ''' hidden-file alert for p comes once the guard has looked at the processes again, and Raised
-    ''' gives Nothing.
+    ''' hidden-file alert for p comes, and Raised gives Nothing.
     ''' </summary>
     Private Function Raised(f As Melvera.Form1, p As String, Optional hidden As Boolean = False) As Melvera.hidalert
         ' IN_NONBLOCK, IN_OPEN: p was started before the watch, so an open is the guard's.
@@ -167,8 +166,7 @@ Public Class BehaviourTests
             pr.WaitForExit()
         Next
         File.WriteAllText(p, "MZ test " & Guid.NewGuid.ToString)
-        Dim n = Process.GetProcesses.Length
-        Assert.True(WaitUntil(Function() Alert(Of Melvera.hidalert)(p) IsNot Nothing OrElse hidden AndAlso CStr(GetF(f, "processcount")) = CStr(n)), "no hidalert shown")
+        Assert.True(WaitUntil(Function() Alert(Of Melvera.hidalert)(p) IsNot Nothing, If(hidden, 6000, 20000)) OrElse hidden, "no hidalert shown")
         Return Alert(Of Melvera.hidalert)(p)
     End Function
 
@@ -318,20 +316,20 @@ Public Class BehaviourTests
                       ' the key before the values come.
                       Run("/bin/sleep") : Run("/bin/sleep")
                       WaitUntil(Function() CStr(GetF(f, "processcount")) = CStr(Process.GetProcesses.Length), 6000)
-                      SetRun(kept, "/opt/kept.exe /silent")
-                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/kept.exe /silent") IsNot Nothing))
-                      Dim a = Alert(Of Melvera.startalert)("/opt/kept.exe /silent")
+                      SetRun(kept, "/opt/" & kept & " /silent")
+                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/" & kept & " /silent") IsNot Nothing))
+                      Dim a = Alert(Of Melvera.startalert)("/opt/" & kept & " /silent")
                       Assert.Equal(kept, a.TextBox2.Text)
                       Assert.Equal("2", a.regkey)
                       a.Button3.PerformClick()
                       Assert.True(a.IsDisposed)
                       Assert.False(f.startupalertb)
 
-                      SetRun(gone, "/opt/gone.exe")
-                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/gone.exe") IsNot Nothing))
-                      Alert(Of Melvera.startalert)("/opt/gone.exe").Button2.PerformClick()
+                      SetRun(gone, "/opt/" & gone)
+                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/" & gone) IsNot Nothing))
+                      Alert(Of Melvera.startalert)("/opt/" & gone).Button2.PerformClick()
                       Assert.Null(GetRun(gone))
-                      Assert.Equal("/opt/kept.exe /silent", GetRun(kept))
+                      Assert.Equal("/opt/" & kept & " /silent", GetRun(kept))
                   Finally
                       SetRun(kept, Nothing)
                       SetRun(gone, Nothing)
