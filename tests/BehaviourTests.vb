@@ -341,14 +341,16 @@ Public Class BehaviourTests
     Public Sub RunValueOfWhitelistedPathOrInGameModeRaisesNoAlert()
         Guard(Sub(f)
                   Dim listed = "behlisted" & Now.Ticks, quiet = "behquiet" & Now.Ticks
+                  ' The guard has looked at the key as it is now (another program may change it).
+                  Dim looked As Func(Of Boolean) = Function()
+                                                       Using k = Registry.CurrentUser.OpenSubKey(RunKey)
+                                                           Return CStr(GetF(f, "r2count")) = CStr(k.ValueCount)
+                                                       End Using
+                                                   End Function
                   Try
                       f.localwhitelist.Add(listed)
                       SetRun(listed, "/opt/" & listed)
-                      Dim count As Integer
-                      Using k = Registry.CurrentUser.OpenSubKey(RunKey)
-                          count = k.ValueCount
-                      End Using
-                      Assert.True(WaitUntil(Function() CStr(GetF(f, "r2count")) = CStr(count)))
+                      Assert.True(WaitUntil(looked))
                       S.gamemode = True
                       SetRun(quiet, "/opt/" & quiet)
                       Pump(5000)
@@ -361,9 +363,7 @@ Public Class BehaviourTests
                       ' The guard looks only when the number of values changes: let it see the
                       ' number again, so that the next test's new value is a change.
                       S.gamemode = False
-                      Using k = Registry.CurrentUser.OpenSubKey(RunKey)
-                          WaitUntil(Function() CStr(GetF(f, "r2count")) = CStr(k.ValueCount), 6000)
-                      End Using
+                      WaitUntil(looked, 6000)
                   End Try
               End Sub)
     End Sub
