@@ -149,9 +149,9 @@ Public Class ShieldsTests
             f.CheckBox1.Checked = True
             Assert.True(Settings.startup)
             Assert.True(File.Exists(xml))
-            Assert.Contains(Application.StartupPath & "\xvirusstart.exe", File.ReadAllText(xml))
-            ' Shell does not wait for SchTasks.
+            ' Shell does not wait for SchTasks. The task holds the XML (C:\telvevik is every copy's).
             Assert.True(WaitUntil(Function() File.Exists(task)))
+            Assert.Contains(Application.StartupPath & "\xvirusstart.exe", File.ReadAllText(task))
         Finally
             f.CheckBox1.Checked = False
             If File.Exists(xml) Then File.Delete(xml)
