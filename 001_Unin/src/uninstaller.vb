@@ -120,9 +120,10 @@ emptylineskip:
         End Try
 lngjump:
         Try
-            ' ProcessName has no ".exe" and is compared exactly. One failed Kill ends the loop for
-            ' all later processes.
+            ' ProcessName has no ".exe" and is compared exactly. A process that has ended since the
+            ' list was taken, or can't be killed, is passed over.
             For Each proc As Process In Process.GetProcesses
+              Try
                 If proc.ProcessName = "Telvevik Personal Guard" Then
                     proc.Kill()
                 End If
@@ -138,7 +139,8 @@ lngjump:
                 If proc.ProcessName = "Startup" Then
                     proc.Kill()
                 End If
-
+              Catch ex As Exception
+              End Try
             Next
         Catch ex As Exception
         End Try
