@@ -16,8 +16,14 @@ Public Class UninstallerTests
         Return dir
     End Function
 
-    <Fact>
-    Public Sub Uninstall_RemovesTheProductsTraces_ThenShowsItsMessage()
+    ''' <summary>
+    ''' The language choice as an editor leaves it (a line break at the end), and a choice whose
+    ''' language has no file (the message falls back to English): both uninstall.
+    ''' </summary>
+    <Theory>
+    <InlineData("English" & vbCrLf)>
+    <InlineData("Dutch")>
+    Public Sub Uninstall_RemovesTheProductsTraces_ThenShowsItsMessage(language As String)
         Dim root = Path.Combine(Path.GetTempPath(), "unintest_" & Guid.NewGuid().ToString("N"))
         Dim inst = Path.Combine(root, "inst"), home = Path.Combine(root, "home"), mreg = Path.Combine(root, "mreg")
         Dim cdrive = Path.GetPathRoot(inst)
@@ -28,7 +34,7 @@ Public Class UninstallerTests
                 File.Copy(f, Path.Combine(inst, Path.GetFileName(f)))
             Next
             File.Copy(Path.Combine(AppDir, "language", "English.lng"), Path.Combine(inst, "language", "English.lng"))
-            File.WriteAllText(Path.Combine(inst, "currentlng.dat"), "English")
+            File.WriteAllText(Path.Combine(inst, "currentlng.dat"), language)
             File.WriteAllText(Path.Combine(inst, "viruslist.db"), "")
             Directory.CreateDirectory(Path.Combine(cdrive, "telvevik"))
             File.WriteAllText(Path.Combine(cdrive, "telvevik", "startup.xml"), "<Task/>")

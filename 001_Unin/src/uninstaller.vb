@@ -35,8 +35,13 @@ Public Class uninstaller
             GoTo lngjump
         End If
         Dim langfilereader As New IO.StreamReader(langfile)
-        lng = langfilereader.ReadToEnd
+        lng = langfilereader.ReadToEnd.Trim
         langfilereader.Close()
+        ' The same English fallback when the chosen language has no file.
+        If Not File.Exists(Application.StartupPath & "\language\" & lng & ".lng") Then
+            uninstalled = "Telvevik has been uninstalled successfully"
+            GoTo lngjump
+        End If
         lngread = New IO.StreamReader(Application.StartupPath & "\language\" & lng & ".lng")
         Dim lang As String = lngread.ReadToEnd
         lngread.Close()
@@ -144,10 +149,12 @@ lngjump:
             Next
         Catch ex As Exception
         End Try
-        ' If the folder delete throws, startup.xml is left in place.
         Try
             deleteStartupEntry()
             Directory.Delete(cdrive & "telvevik", True)
+        Catch ex As Exception
+        End Try
+        Try
             If File.Exists(cdrive & "startup.xml") Then
                 File.Delete(cdrive & "startup.xml")
             End If
