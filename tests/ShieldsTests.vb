@@ -163,20 +163,27 @@ Public Class ShieldsTests
     <Fact>
     Public Sub TaskManagerListsTheProcessesAndKillsTheSelectedOne()
         Dim child = Process.Start(New ProcessStartInfo("/bin/sleep", "120") With {.UseShellExecute = False})
+        ' Also selected: a process that is still listed after the kill, as its parent (the shell,
+        ' become "sleep") never collects it.
+        Dim keeper = Process.Start(New ProcessStartInfo("/bin/sh", "-c 'sleep 120 & echo $!; exec sleep 120'") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim kept = keeper.StandardOutput.ReadLine()
         Dim tm = Melvera.My.MyProject.Forms.Tmanager
+        Dim row = Function(id As String) tm.ListView1.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(r) r.SubItems(4).Text = id)
         Try
             tm.Show()
             Assert.True(WaitUntil(Function() tm.Visible AndAlso tm.ListView1.Items.Count > 1))
-            Dim row = tm.ListView1.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(4).Text = CStr(child.Id))
-            row.Selected = True
-            ' Under Mono, reading the name of the process just killed may throw: the handler then
-            ' shows the error in a message box.
+            row(CStr(child.Id)).Selected = True
+            row(kept).Selected = True
             Using AutoClose()
                 tm.Button9.PerformClick()
             End Using
             Assert.True(child.WaitForExit(10000))
+            ' The killed process's row goes, the row of the one still listed stays.
+            Assert.Null(row(CStr(child.Id)))
+            Assert.NotNull(row(kept))
         Finally
             If Not child.HasExited Then child.Kill()
+            keeper.Kill()
             tm.Close()
         End Try
     End Sub

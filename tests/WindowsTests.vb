@@ -263,6 +263,33 @@ Public Class WindowsTests
     End Sub
 
     ''' <summary>
+    ''' The behaviour alerts rise from below the screen 2 pixels a tick and stop on it, also when
+    ''' they rise an odd number of pixels (as a form scaled to another height does).
+    ''' </summary>
+    <Fact>
+    Public Sub Alerts_RisingAnOddHeightStopOnTheScreen()
+        MainForm()
+        Dim exe = Path.Combine(Path.GetTempPath(), "wintest_" & Guid.NewGuid().ToString("N") & ".exe")
+        File.WriteAllText(exe, "MZ alert")
+        Dim h As New Melvera.hidalert, s As New Melvera.scriptalert
+        h.Label1.Text = exe
+        s.Label1.Text = exe
+        Dim area = Screen.PrimaryScreen.WorkingArea
+        Try
+            For Each a As Form In {h, s}
+                If (area.Height - a.Height) Mod 2 = 0 Then a.Height += 1
+                a.Show()
+            Next
+            Assert.True(WaitUntil(Function() Not h.Timer1.Enabled AndAlso Not s.Timer1.Enabled, 10000))
+            Assert.True(h.Top >= 0 AndAlso h.Bottom <= area.Bottom AndAlso s.Top >= 0 AndAlso s.Bottom <= area.Bottom)
+        Finally
+            h.Close()
+            s.Close()
+            File.Delete(exe)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Yes ends the process, so TrayClose_Yes runs in a second test run of its own (the Exit
     ''' trait, left out of the main run): that process ends, with the settings saved.
     ''' </summary>

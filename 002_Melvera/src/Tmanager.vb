@@ -56,8 +56,8 @@ Public Class Tmanager
             Catch ex As Exception
                 Continue For
             End Try
+            Dim row As ListViewItem = Nothing
             Try
-                Dim row As ListViewItem = Nothing
                 ' Invoke waits for the delegate to finish, so row is assigned before the following
                 ' Invokes add sub-items to it.
                 Me.Invoke(Sub() row = ListView1.Items.Add(pp.ProcessName))
@@ -75,7 +75,9 @@ Public Class Tmanager
                 Me.Invoke(Sub() row.SubItems.Add(pp.Id))
                 i += 1
             Catch ex As Exception
-
+                ' A process that ends or denies access meanwhile leaves no partial row, as the kill
+                ' handlers read its ID.
+                If row IsNot Nothing Then Me.Invoke(Sub() ListView1.Items.Remove(row))
             End Try
         Next
         ' Sorting uses the item text, which is the process name in column 0.
@@ -259,9 +261,13 @@ Public Class Tmanager
                     areyousure.ShowDialog()
                 Else
                     Process.GetProcessById(item.SubItems(4).Text).Kill()
+                    ' Kill only starts the ending: wait for it, so that the row goes once the
+                    ' process has left the list.
+                    pp.WaitForExit(1000)
+                    move = 1
                     Dim pk() As Process = Process.GetProcesses
                     For Each p As Process In pk
-                        If p.ProcessName = item.SubItems(0).Text Then move = 1
+                        If p.Id = item.SubItems(4).Text Then move = 0
                     Next
                     If move = 1 Then ListView1.Items.Remove(item)
                 End If
@@ -301,10 +307,13 @@ Public Class Tmanager
                         ' Exit status 0 is passed, and the returned status is not checked. Reading
                         ' Handle throws when access is denied, which is reported by the Catch
                         ' below.
-                        ZwTerminateProcess(Process.GetProcessById(item.SubItems(4).Text).Handle, 0)
+                        Dim pp As Process = Process.GetProcessById(item.SubItems(4).Text)
+                        ZwTerminateProcess(pp.Handle, 0)
+                        pp.WaitForExit(1000)
+                        move = 1
                         Dim pk() As Process = Process.GetProcesses
                         For Each p As Process In pk
-                            If p.ProcessName = item.SubItems(0).Text Then move = 1
+                            If p.Id = item.SubItems(4).Text Then move = 0
                         Next
                         If move = 1 Then ListView1.Items.Remove(item)
                     End If

@@ -210,6 +210,7 @@ Public Class hidalert
             Me.Close()
         Else
             TextBox1.Text = Label1.Text
+            Dim fs As FileStream = Nothing
 
             Try
                 If Label1.Text = "" Then
@@ -226,7 +227,7 @@ Public Class hidalert
                 End If
                 Dim timage As FileInfo = New IO.FileInfo(Label1.Text)
                 Dim imageFileLength As Long = timage.Length
-                Dim fs As FileStream = New IO.FileStream(Label1.Text, FileMode.Open, FileAccess.Read, FileShare.Read)
+                fs = New IO.FileStream(Label1.Text, FileMode.Open, FileAccess.Read, FileShare.Read)
                 Dim br As BinaryReader = New IO.BinaryReader(fs)
                 Dim imageData As Byte()
                 ' ReadBytes takes an Integer, so a file over 2 GB fails the conversion and ends in
@@ -245,6 +246,7 @@ Public Class hidalert
                     Exit Sub
                 End If
             Catch ex As Exception
+                If fs IsNot Nothing Then fs.Close()
                 Form1.startupalertb = False
                 alertclosed = 1
                 Me.Close()
@@ -291,7 +293,7 @@ Public Class hidalert
             Dim modName As String
             Try
                 modName = p.Modules(0).FileName
-            Catch ex As System.ComponentModel.Win32Exception
+            Catch ex As Exception
                 modName = "n/a"
             End Try
             If modName <> "n/a" Then

@@ -184,15 +184,13 @@ Public Class scriptalert
             Dim k As Integer
             k = 0
             While k < prl.Length
-                ' Any exception, for example one from MainModule on a process it cannot inspect,
-                ' ends the whole scan. The form still closes.
-                If prl(k).MainModule.FileName = Label1.Text Then
-
-                    Dim proi() As System.Diagnostics.Process
-                    proi = System.Diagnostics.Process.GetProcessesByName(prl(k).ProcessName)
-                    ' Only the first process returned for that name is resumed.
-                    ResumeProcess(proi(0))
-                End If
+                ' A process that cannot be inspected, for example by MainModule, is skipped.
+                Try
+                    If prl(k).MainModule.FileName = Label1.Text Then
+                        ResumeProcess(prl(k))
+                    End If
+                Catch ex As Exception
+                End Try
                 k += 1
             End While
         Catch ex As Exception
@@ -214,12 +212,12 @@ Public Class scriptalert
             Dim k As Integer
             k = 0
             While k < prl.Length
-                If prl(k).MainModule.FileName = Label1.Text Then
-
-                    Dim proi() As System.Diagnostics.Process
-                    proi = System.Diagnostics.Process.GetProcessesByName(prl(k).ProcessName)
-                    ResumeProcess(proi(0))
-                End If
+                Try
+                    If prl(k).MainModule.FileName = Label1.Text Then
+                        ResumeProcess(prl(k))
+                    End If
+                Catch ex As Exception
+                End Try
                 k += 1
             End While
 
