@@ -204,10 +204,12 @@ Public Class ScannerTests
         Using k = Registry.CurrentUser.CreateSubKey(sub1)
             k.SetValue("Run", "harmless.exe")
             k.SetValue("Other", "harmless.exe")
+            k.SetValue("Bin", New Byte() {1, 2})
         End Using
         cleanup.Add(Sub() Registry.CurrentUser.DeleteSubKeyTree(sub1, False))
-        ' A value whose data differs, and one under a key that does not exist, are not listed.
-        Dbs(reg:={"key|hkcu|" & sub1, "x|hkcu|" & sub1 & "|Run|harmless.exe", "x|hkcu|" & sub1 & "|Other|different.exe", "x|hkcu|" & sub1 & "Missing|Run|harmless.exe"})
+        ' A value whose data differs or is of another type (bytes), and one under a key that does
+        ' not exist, are not listed.
+        Dbs(reg:={"key|hkcu|" & sub1, "x|hkcu|" & sub1 & "|Run|harmless.exe", "x|hkcu|" & sub1 & "|Other|different.exe", "x|hkcu|" & sub1 & "|Bin|harmless.exe", "x|hkcu|" & sub1 & "Missing|Run|harmless.exe"})
         CallM(F, "Button23_Click", F.Button23, EventArgs.Empty)
         WaitScanEnd()
         Dim threats = Found()
@@ -274,6 +276,56 @@ Public Class ScannerTests
         End Try
         Dim restored = Xml.Linq.XElement.Load(values).Elements("value").Where(Function(v) CStr(v.Attribute("name")) = "Run").Select(Function(v) v.Value)
         Assert.Equal({data}, restored.ToArray)
+    End Sub
+
+    ''' <summary>
+    ''' Whitelist Selected that cannot write the whitelist (a folder stands in for it: root writes
+    ''' any file) keeps the item listed; Quarantine of a key whose export fails keeps the key.
+    ''' </summary>
+    <Fact>
+    Public Sub WhitelistOrQuarantineThatFailsKeepsTheItem()
+        Dim sub1 = "Software\MelveraScanTest" & Guid.NewGuid.ToString("N"), keyText = "HKEY_CURRENT_USER\" & sub1
+        Registry.CurrentUser.CreateSubKey(sub1).Close()
+        cleanup.Add(Sub() Registry.CurrentUser.DeleteSubKeyTree(sub1, False))
+        Dbs(reg:={"key|hkcu|" & sub1})
+        CallM(F, "Button23_Click", F.Button23, EventArgs.Empty)
+        WaitScanEnd()
+        Dim wl = Path.Combine(AppDir, "localwhitelist.db"), path0 = Environment.GetEnvironmentVariable("PATH")
+        File.Delete(wl)
+        Directory.CreateDirectory(wl)
+        cleanup.Add(Sub() Directory.Delete(wl))
+        File.WriteAllText(Path.Combine(dir, "reg.exe"), "#!/bin/sh" & vbLf & "exit 1" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(dir, "reg.exe")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & path0)
+        Dim seen As New List(Of String)
+        Try
+            Using AutoClose(seen)
+                Check(keyText)
+                F.Button24.PerformClick()          ' Whitelist Selected
+                Assert.True(Found().ContainsKey(keyText))
+                Assert.NotEmpty(seen)
+                Check(keyText)
+                F.ToolStripMenuItem2.PerformClick() ' Quarantine
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path0)
+        End Try
+        Assert.NotNull(Registry.CurrentUser.OpenSubKey(sub1))
+    End Sub
+
+    ''' <summary>Open File Path of a key or value sets the key regedit opens at, also before regedit's first run.</summary>
+    <Fact>
+    Public Sub OpenFilePathSetsTheKeyRegeditOpensAt()
+        Const applet = "Software\Microsoft\Windows\CurrentVersion\Applets\Regedit"
+        For Each item In {({"HKEY_CURRENT_USER\Software\A", "Registry.Key"}), ({"HKEY_CURRENT_USER\Software\B|Run|x.exe", "Registry.Value"})}
+            Registry.CurrentUser.DeleteSubKeyTree(applet, False)
+            ' The regedit a click started has ended (under Mono the name of an ended process throws).
+            Pump(1000)
+            F.ListView1.Items.Clear()
+            F.ListView1.Items.Add(New ListViewItem(item)).Selected = True
+            F.ToolStripMenuItem4.PerformClick()
+            Assert.Equal(item(0).Split("|"c)(0), Registry.CurrentUser.OpenSubKey(applet).GetValue("LastKey"))
+        Next
     End Sub
 
     ''' <summary>

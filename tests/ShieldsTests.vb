@@ -123,13 +123,18 @@ Public Class ShieldsTests
     Public Sub ShellfileHandsThePathToTheRunningProgramWhichScansIt()
         Dim f = MainForm()
         WaitScanEnd(f)
-        Dim folder = NewFolder()
-        Dim target = Path.Combine(folder, "a.txt")
-        ' As Explorer runs "shellfile.exe %1".
-        Using p = Process.Start(Path.Combine(AppDir, "shellfile.exe"), target)
+        Dim target = Path.Combine(NewFolder(), "a  b.txt")
+        File.WriteAllText(target, "plain")
+        ' The option turned on registers the menu command, which Explorer runs with the chosen path
+        ' for %1: the program it names first, the rest its arguments.
+        f.CheckBox2.Checked = False
+        f.CheckBox2.Checked = True
+        Dim cmd = CStr(Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command").GetValue("")).Replace("%1", target)
+        Dim exe = Text.RegularExpressions.Regex.Match(cmd, "^(""[^""]*""|\S+)").Value
+        Using p = Process.Start(exe.Trim(""""c), cmd.Substring(exe.Length))
             Assert.True(p.WaitForExit(30000))
         End Using
-        ' Timer4, started at start-up, takes it on the UI thread.
+        ' Timer4, started with the option, takes it on the UI thread.
         Assert.True(WaitUntil(Function() f.FolderBrowserDialog1.SelectedPath = target, 30000))
         WaitScanEnd(f)
         Assert.Equal("1", CStr(GetF(f, "scanned")))

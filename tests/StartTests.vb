@@ -91,6 +91,8 @@ Public Class StartTests
         Assert.Equal("High Priority", S.scanprior)
         Assert.Equal("High Priority", f.ComboBox3.Text)
         Assert.Equal("High", S.fghlevel)
+        ' The Explorer menu command quotes the program and the chosen path (%1): either may hold spaces.
+        Assert.Equal("""" & AppDir & "\shellfolder.exe"" ""%1""", Microsoft.Win32.Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context\Command").GetValue(""))
         ' Back to the test defaults through the controls, so that they show them too.
         f.CheckBox4.Checked = False
         f.CheckBox1.Checked = False
@@ -160,6 +162,29 @@ Public Class StartTests
             XCloseDisplay(display)
         End Try
     End Function
+
+    ''' <summary>At start the programs of the Run keys (the values' commands) are known to the behaviour guard.</summary>
+    <Fact>
+    Public Sub StartRecordsTheProgramsOfTheRunKeys()
+        Dim f = MainForm()
+        Dim name = "starttest" & Now.Ticks, exe = "C:\Tools\" & name & ".exe", guard = GetF(f, "behaviorguard")
+        Dim run = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
+        ' The running guard leaves the value alone in game mode, until it has seen it gone again.
+        S.gamemode = True
+        run.SetValue(name, """" & exe & """")
+        Try
+            CallM(f, "prepreg")
+        Finally
+            ' prepreg starts a guard of its own: the one running since the start stays.
+            CType(GetF(f, "behaviorguard"), Threading.Thread).Abort()
+            SetF(f, "behaviorguard", guard)
+            run.DeleteValue(name)
+            WaitUntil(Function() CStr(GetF(f, "r2count")) = CStr(run.ValueCount), 6000)
+            S.gamemode = False
+            run.Close()
+        End Try
+        Assert.Contains(exe, CType(GetF(f, "behdb"), List(Of String)))
+    End Sub
 
     <Fact>
     Public Sub MissingDatabaseAsksForAnUpdate()

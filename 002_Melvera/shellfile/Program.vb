@@ -1,12 +1,12 @@
 ''' <summary>
-''' shellfile.exe: the Explorer menu command for a file ("shellfile.exe %1", written by Form1
-''' under HKEY_CLASSES_ROOT\*\Shell\telvevik_context\Command). It hands the chosen path to the
-''' running Telvevik: the path goes to appData\telvevik\antivirus\rscan, which Form1's Timer4
+''' shellfile.exe: the Explorer menu command for a file ("<folder>\shellfile.exe" "%1", written by
+''' Form1 under HKEY_CLASSES_ROOT\*\Shell\telvevik_context\Command). It hands the chosen path to
+''' the running Telvevik: the path goes to appData\telvevik\antivirus\rscan, which Form1's Timer4
 ''' takes and scans with usbscan3.
 ''' </summary>
 Module Program
     Sub Main(args As String())
-        ' %1 is not quoted in the command, so a path with spaces comes as several arguments.
+        ' %1 is quoted in the command, so a path with spaces comes as one argument.
         If args.Length = 0 Then Exit Sub
         Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "telvevik", "antivirus")
         Directory.CreateDirectory(folder)

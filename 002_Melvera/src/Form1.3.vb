@@ -152,27 +152,32 @@ Partial Public Class Form1
                         folderKey.DeleteSubKeyTree(contextmenuitem)
                     End If
 
-                    folderKey.CreateSubKey("telvevik_context")
+                    folderKey.CreateSubKey("telvevik_context").Close()
+                    folderKey.Close()
                     folderKey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context", True)
                     folderKey.SetValue("Icon", Reflection.Assembly.GetEntryAssembly.Location)
                     folderKey.SetValue("MUIVerb", contextmenuitem)
-                    folderKey.CreateSubKey("Command")
+                    folderKey.CreateSubKey("Command").Close()
+                    folderKey.Close()
                     folderKey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context\Command", True)
                     ' Explorer replaces %1 with the selected folder path when it runs the command.
-                    folderKey.SetValue("", Application.StartupPath + "\shellfolder.exe" + " %1")
+                    ' Both paths are quoted, as either may hold spaces.
+                    folderKey.SetValue("", """" + Application.StartupPath + "\shellfolder.exe"" ""%1""")
                     folderKey.Close()
 
                     Dim fileKey As RegistryKey = Registry.ClassesRoot.OpenSubKey("*\Shell\", True)
                     If Not Registry.ClassesRoot.OpenSubKey("*\Shell\" & contextmenuitem) Is Nothing Then
                         fileKey.DeleteSubKeyTree(contextmenuitem)
                     End If
-                    fileKey.CreateSubKey("telvevik_context")
+                    fileKey.CreateSubKey("telvevik_context").Close()
+                    fileKey.Close()
                     fileKey = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context", True)
                     fileKey.SetValue("Icon", Reflection.Assembly.GetEntryAssembly.Location)
                     fileKey.SetValue("MUIVerb", contextmenuitem)
-                    fileKey.CreateSubKey("Command")
+                    fileKey.CreateSubKey("Command").Close()
+                    fileKey.Close()
                     fileKey = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command", True)
-                    fileKey.SetValue("", Application.StartupPath + "\shellfile.exe" + " %1")
+                    fileKey.SetValue("", """" + Application.StartupPath + "\shellfile.exe"" ""%1""")
                     fileKey.Close()
 
                 End If
@@ -325,8 +330,8 @@ Partial Public Class Form1
         If rk_lm_run Is Nothing Then
         Else
             For i = 0 To rk_lm_run.ValueCount - 1
-                ' These are registry value names; the command data of each value is not read.
-                rk_lm_run_file = rk_lm_run.GetValueNames.GetValue(i)
+                ' The command of each value (its data), not the value's name.
+                rk_lm_run_file = rk_lm_run.GetValue(rk_lm_run.GetValueNames.GetValue(i))
                 ' Quotes are dropped and everything from the first slash on is cut off. For
                 ' example, tool /silent becomes "tool " with the trailing space kept.
                 If rk_lm_run_file.Contains(Chr(34)) Then
@@ -350,7 +355,7 @@ Partial Public Class Form1
         If rk_cu_run Is Nothing Then
         Else
             For i = 0 To rk_cu_run.ValueCount - 1
-                rk_cu_run_file = rk_cu_run.GetValueNames.GetValue(i)
+                rk_cu_run_file = rk_cu_run.GetValue(rk_cu_run.GetValueNames.GetValue(i))
                 If rk_cu_run_file.Contains(Chr(34)) Then
                     rk_cu_run_file = rk_cu_run_file.Replace(Chr(34), "")
                 End If
@@ -371,7 +376,7 @@ Partial Public Class Form1
         If rk_lm_runonce Is Nothing Then
         Else
             For i = 0 To rk_lm_runonce.ValueCount - 1
-                rk_lm_runonce_file = rk_lm_runonce.GetValueNames.GetValue(i)
+                rk_lm_runonce_file = rk_lm_runonce.GetValue(rk_lm_runonce.GetValueNames.GetValue(i))
                 If rk_lm_runonce_file.Contains(Chr(34)) Then
                     rk_lm_runonce_file = rk_lm_runonce_file.Replace(Chr(34), "")
                 End If
@@ -392,7 +397,7 @@ Partial Public Class Form1
         If rk_cu_runonce Is Nothing Then
         Else
             For i = 0 To rk_cu_runonce.ValueCount - 1
-                rk_cu_runonce_file = rk_cu_runonce.GetValueNames.GetValue(i)
+                rk_cu_runonce_file = rk_cu_runonce.GetValue(rk_cu_runonce.GetValueNames.GetValue(i))
                 If rk_cu_runonce_file.Contains(Chr(34)) Then
                     rk_cu_runonce_file = rk_cu_runonce_file.Replace(Chr(34), "")
                 End If

@@ -27,22 +27,25 @@ Partial Public Class Form1
                             ' hive's first backslash into "|" splits it in three. For example,
                             ' "HKEY_CURRENT_USER\Software\Run|Foo" gives {"HKEY_CURRENT_USER",
                             ' "Software\Run", "Foo"}. A hive outside these five matches no branch,
-                            ' so nothing is deleted and no message appears.
+                            ' so no key is opened and, as for a missing key, an error is shown.
                             Dim value() As String = ListView1.Items.Item(i).Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|").Split("|")
+                            Dim key As RegistryKey = Nothing
                             If value(0) = "HKEY_LOCAL_MACHINE" Then
                                 ' OpenSubKey returns Nothing for a missing key, and the resulting
                                 ' exception is shown below. DeleteValue with False does not throw
                                 ' when the value is already gone.
-                                My.Computer.Registry.LocalMachine.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                                key = My.Computer.Registry.LocalMachine.OpenSubKey(value(1), True)
                             ElseIf value(0) = "HKEY_USERS" Then
-                                My.Computer.Registry.Users.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                                key = My.Computer.Registry.Users.OpenSubKey(value(1), True)
                             ElseIf value(0) = "HKEY_CURRENT_USER" Then
-                                My.Computer.Registry.CurrentUser.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                                key = My.Computer.Registry.CurrentUser.OpenSubKey(value(1), True)
                             ElseIf value(0) = "HKEY_CLASSES_ROOT" Then
-                                My.Computer.Registry.ClassesRoot.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                                key = My.Computer.Registry.ClassesRoot.OpenSubKey(value(1), True)
                             ElseIf value(0) = "HKEY_CURRENT_CONFIG" Then
-                                My.Computer.Registry.CurrentConfig.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                                key = My.Computer.Registry.CurrentConfig.OpenSubKey(value(1), True)
                             End If
+                            key.DeleteValue(value(2), False)
+                            key.Close()
                         Catch ex As Exception
                             MsgBox(ex.Message, MsgBoxStyle.Critical)
                         End Try
@@ -114,8 +117,7 @@ Partial Public Class Form1
                         If ListView1.Items(i).SubItems(1).Text = "Registry.Value" Then
                             ' A registry value is stored as "key\valuename", in memory and in the
                             ' file. For example, "HKEY_CURRENT_USER\Software\Run|Foo" becomes
-                            ' "HKEY_CURRENT_USER\Software\Run\Foo". Any exception here
-                            ' is swallowed, and the item is still removed from the view below.
+                            ' "HKEY_CURRENT_USER\Software\Run\Foo".
                             localwhitelist.Add(ListView1.Items(i).Text.Split("|")(0) & "\" & ListView1.Items(i).Text.Split("|")(1))
                             objWriter.WriteLine(ListView1.Items(i).Text.Split("|")(0) & "\" & ListView1.Items(i).Text.Split("|")(1))
                             objWriter.Close()
@@ -125,14 +127,18 @@ Partial Public Class Form1
                             objWriter.Close()
                         End If
                     Catch ex As Exception
+                        ' An item that could not be written stays in the view, unchecked.
+                        ListView1.Items(i).Checked = False
+                        MsgBox(ex.Message, MsgBoxStyle.Critical)
                     End Try
                 End If
             Next
 
+            Dim done As Boolean = ListView1.CheckedItems.Count > 0
             For Each itm As Object In ListView1.CheckedItems
                 ListView1.Items.Remove(itm)
             Next
-            MsgBox(whitelisted, MsgBoxStyle.Information)
+            If done Then MsgBox(whitelisted, MsgBoxStyle.Information)
         Else
             MsgBox(selectfile, MsgBoxStyle.Information)
         End If
@@ -171,7 +177,8 @@ Partial Public Class Form1
                             Proses.Kill()
                         End If
                     Next
-                    Dim fakeregedit As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit", True)
+                    ' CreateSubKey also makes regedit's key where regedit has never run.
+                    Dim fakeregedit As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
                     fakeregedit.SetValue("LastKey", Selecteditems.Text)
                     fakeregedit.Close()
                     Process.Start("regedit.exe")
@@ -185,7 +192,7 @@ Partial Public Class Form1
                             Proses.Kill()
                         End If
                     Next
-                    Dim fakeregedit1 As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit", True)
+                    Dim fakeregedit1 As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
                     fakeregedit1.SetValue("LastKey", fakemodified(0))
                     fakeregedit1.Close()
                     Process.Start("regedit.exe")
@@ -219,17 +226,20 @@ Partial Public Class Form1
                 If Selectitem.SubItems(1).Text = "Registry.Value" Then
                     Try
                         Dim value() As String = Selectitem.Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|").Split("|")
+                        Dim key As RegistryKey = Nothing
                         If value(0) = "HKEY_LOCAL_MACHINE" Then
-                            My.Computer.Registry.LocalMachine.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                            key = My.Computer.Registry.LocalMachine.OpenSubKey(value(1), True)
                         ElseIf value(0) = "HKEY_USERS" Then
-                            My.Computer.Registry.Users.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                            key = My.Computer.Registry.Users.OpenSubKey(value(1), True)
                         ElseIf value(0) = "HKEY_CURRENT_USER" Then
-                            My.Computer.Registry.CurrentUser.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                            key = My.Computer.Registry.CurrentUser.OpenSubKey(value(1), True)
                         ElseIf value(0) = "HKEY_CLASSES_ROOT" Then
-                            My.Computer.Registry.ClassesRoot.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                            key = My.Computer.Registry.ClassesRoot.OpenSubKey(value(1), True)
                         ElseIf value(0) = "HKEY_CURRENT_CONFIG" Then
-                            My.Computer.Registry.CurrentConfig.OpenSubKey(value(1), True).DeleteValue(value(2), False)
+                            key = My.Computer.Registry.CurrentConfig.OpenSubKey(value(1), True)
                         End If
+                        key.DeleteValue(value(2), False)
+                        key.Close()
                     Catch ex As Exception
                         MsgBox(ex.Message, MsgBoxStyle.Critical)
                     End Try

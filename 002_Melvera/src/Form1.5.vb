@@ -57,53 +57,62 @@ Partial Public Class Form1
                         ' OpenSubKey returns Nothing for a missing key, so that case ends in the
                         ' Catch below. DeleteValue with False does not throw when the value is
                         ' already gone.
+                        Dim key As Microsoft.Win32.RegistryKey = Nothing
                         If split(0) = "HKEY_LOCAL_MACHINE" Then
-                            My.Computer.Registry.LocalMachine.OpenSubKey(split(1), True).DeleteValue(split(2), False)
+                            key = My.Computer.Registry.LocalMachine.OpenSubKey(split(1), True)
                         ElseIf split(0) = "HKEY_USERS" Then
-                            My.Computer.Registry.Users.OpenSubKey(split(1), True).DeleteValue(split(2), False)
+                            key = My.Computer.Registry.Users.OpenSubKey(split(1), True)
                         ElseIf split(0) = "HKEY_CURRENT_USER" Then
-                            My.Computer.Registry.CurrentUser.OpenSubKey(split(1), True).DeleteValue(split(2), False)
+                            key = My.Computer.Registry.CurrentUser.OpenSubKey(split(1), True)
                         ElseIf split(0) = "HKEY_CLASSES_ROOT" Then
-                            My.Computer.Registry.ClassesRoot.OpenSubKey(split(1), True).DeleteValue(split(2), False)
+                            key = My.Computer.Registry.ClassesRoot.OpenSubKey(split(1), True)
                         ElseIf split(0) = "HKEY_CURRENT_CONFIG" Then
-                            My.Computer.Registry.CurrentConfig.OpenSubKey(split(1), True).DeleteValue(split(2), False)
+                            key = My.Computer.Registry.CurrentConfig.OpenSubKey(split(1), True)
                         End If
+                        key.DeleteValue(split(2), False)
+                        key.Close()
                     Catch ex As Exception
                         MsgBox(ex.Message, vbCritical)
 
                     End Try
                 ElseIf item.SubItems(1).Text = "Registry.Key" Then
 
-                    backupkeyname = Application.StartupPath & "\quarantine\registry_backup" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss")
-                    If System.IO.File.Exists(backupkeyname & ".reg") Then
-                        count += 1
-                        backupkeyname = backupkeyname & "_" & count.ToString
-                    End If
-                    If File.Exists(Application.StartupPath & "\quarantine\quarantinedata.txt") = False Then File.Create(Application.StartupPath & "\quarantine\quarantinedata.txt").Dispose()
-                    userfriendlyname = item.Text & "|" & backupkeyname & ".reg|" & "Registry.Key"
-                    Dim logfile2 As StreamWriter = New StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
-                    logfile2.WriteLine(userfriendlyname)
-                    logfile2.Close()
-                    ' The key is exported before it is deleted. WaitForExit makes sure the export
-                    ' has finished before DeleteSubKeyTree runs.
-                    Dim info As New ProcessStartInfo("reg.exe", "export " & ControlChars.Quote & item.Text & ControlChars.Quote & " " & ControlChars.Quote & backupkeyname & ".reg" & ControlChars.Quote)
-                    info.WindowStyle = ProcessWindowStyle.Hidden
-                    Dim process As Process = Process.Start(info)
-                    process.WaitForExit()
-                    split = item.Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|").Split("|"c)
-                    If split(0) = "HKEY_LOCAL_MACHINE" Then
-                        ' With False, DeleteSubKeyTree does not throw if the subkey no longer
-                        ' exists.
-                        My.Computer.Registry.LocalMachine.DeleteSubKeyTree(split(1), False)
-                    ElseIf split(0) = "HKEY_USERS" Then
-                        My.Computer.Registry.Users.DeleteSubKeyTree(split(1), False)
-                    ElseIf split(0) = "HKEY_CURRENT_USER" Then
-                        My.Computer.Registry.CurrentUser.DeleteSubKeyTree(split(1), False)
-                    ElseIf split(0) = "HKEY_CLASSES_ROOT" Then
-                        My.Computer.Registry.ClassesRoot.DeleteSubKeyTree(split(1), False)
-                    ElseIf split(0) = "HKEY_CURRENT_CONFIG" Then
-                        My.Computer.Registry.CurrentConfig.DeleteSubKeyTree(split(1), False)
-                    End If
+                    Try
+                        backupkeyname = Application.StartupPath & "\quarantine\registry_backup" & Date.Now.Day & "-" & Date.Now.Month & "-" & Date.Now.Year & "-" & TimeOfDay.ToString("h-mm-ss")
+                        If System.IO.File.Exists(backupkeyname & ".reg") Then
+                            count += 1
+                            backupkeyname = backupkeyname & "_" & count.ToString
+                        End If
+                        If File.Exists(Application.StartupPath & "\quarantine\quarantinedata.txt") = False Then File.Create(Application.StartupPath & "\quarantine\quarantinedata.txt").Dispose()
+                        userfriendlyname = item.Text & "|" & backupkeyname & ".reg|" & "Registry.Key"
+                        Dim logfile2 As StreamWriter = New StreamWriter(Application.StartupPath & "\quarantine\quarantinedata.txt", True)
+                        logfile2.WriteLine(userfriendlyname)
+                        logfile2.Close()
+                        ' The key is exported before it is deleted. WaitForExit makes sure the export
+                        ' has finished before DeleteSubKeyTree runs; a failed export ends in the Catch
+                        ' below, so the key is not deleted without its backup.
+                        Dim info As New ProcessStartInfo("reg.exe", "export " & ControlChars.Quote & item.Text & ControlChars.Quote & " " & ControlChars.Quote & backupkeyname & ".reg" & ControlChars.Quote)
+                        info.WindowStyle = ProcessWindowStyle.Hidden
+                        Dim process As Process = Process.Start(info)
+                        process.WaitForExit()
+                        If process.ExitCode <> 0 Then Throw New IOException(info.FileName & " " & info.Arguments & ": " & process.ExitCode)
+                        split = item.Text.Replace("HKEY_LOCAL_MACHINE\", "HKEY_LOCAL_MACHINE|").Replace("HKEY_CURRENT_USER\", "HKEY_CURRENT_USER|").Replace("HKEY_CLASSES_ROOT\", "HKEY_CLASSES_ROOT|").Replace("HKEY_USERS\", "HKEY_USERS|").Replace("HKEY_CURRENT_CONFIG\", "HKEY_CURRENT_CONFIG|").Split("|"c)
+                        If split(0) = "HKEY_LOCAL_MACHINE" Then
+                            ' With False, DeleteSubKeyTree does not throw if the subkey no longer
+                            ' exists.
+                            My.Computer.Registry.LocalMachine.DeleteSubKeyTree(split(1), False)
+                        ElseIf split(0) = "HKEY_USERS" Then
+                            My.Computer.Registry.Users.DeleteSubKeyTree(split(1), False)
+                        ElseIf split(0) = "HKEY_CURRENT_USER" Then
+                            My.Computer.Registry.CurrentUser.DeleteSubKeyTree(split(1), False)
+                        ElseIf split(0) = "HKEY_CLASSES_ROOT" Then
+                            My.Computer.Registry.ClassesRoot.DeleteSubKeyTree(split(1), False)
+                        ElseIf split(0) = "HKEY_CURRENT_CONFIG" Then
+                            My.Computer.Registry.CurrentConfig.DeleteSubKeyTree(split(1), False)
+                        End If
+                    Catch ex As Exception
+                        MsgBox(ex.Message, vbCritical)
+                    End Try
                 Else
                     Try
                         ' A running file is stopped first so that copying and deleting it is not
@@ -132,8 +141,9 @@ Partial Public Class Form1
                     Catch ex As Exception
                         If System.IO.File.Exists(item.Text) Then
                             ' Flag 4 of MoveFileEx defers the move until the next restart, which
-                            ' is why the restart prompt is shown.
-                            Call MoveFileEx(item.Text, logfilename, 4)
+                            ' is why the restart prompt is shown; flag 1 lets it replace the copy
+                            ' already made above.
+                            Call MoveFileEx(item.Text, logfilename, 5)
                             Dim streamreader As StreamReader = New StreamReader(Application.StartupPath & "\quarantine\quarantinedata.txt")
                             Dim toaddcheck As String = streamreader.ReadToEnd
                             streamreader.Close()

@@ -557,6 +557,9 @@ Partial Public Class Form1
         On Error Resume Next
         loadregdb()
         For o = 0 To reglist.Count - 1
+            ' A rule whose check throws (a key that cannot be opened for writing, value data of
+            ' another type) is not listed: the scan goes on with the next rule.
+            On Error GoTo nextrule
             Dim nufy As New i With {
                 .gf = Me
             }
@@ -603,7 +606,7 @@ Partial Public Class Form1
                 End If
             Else
                 If nufy.ge(1) = "hkml" Then
-                    If My.Computer.Registry.LocalMachine.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                    If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
                         If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gl))
                             Invoke(New MethodInvoker(AddressOf ylabel31))
@@ -611,7 +614,7 @@ Partial Public Class Form1
                     End If
                 ElseIf nufy.ge(1) = "hku" Then
                     If Not localwhitelist.Contains("HKEY_USERS\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.Users.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                        If My.Computer.Registry.GetValue("HKEY_USERS\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
 
                             Invoke(New MethodInvoker(AddressOf nufy.gm))
                             Invoke(New MethodInvoker(AddressOf ylabel32))
@@ -619,28 +622,31 @@ Partial Public Class Form1
                     End If
                 ElseIf nufy.ge(1) = "hkcu" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_USER\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.CurrentUser.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                        If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gn))
                             Invoke(New MethodInvoker(AddressOf ylabel33))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcr" Then
                     If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.ClassesRoot.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                        If My.Computer.Registry.GetValue("HKEY_CLASSES_ROOT\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.go))
                             Invoke(New MethodInvoker(AddressOf ylabel34))
                         End If
                     End If
                 ElseIf nufy.ge(1) = "hkcc" Then
                     If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.CurrentConfig.OpenSubKey(nufy.ge(2), True)?.GetValue(nufy.ge(3), Nothing) = nufy.ge(4) Then
+                        If My.Computer.Registry.GetValue("HKEY_CURRENT_CONFIG\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
                             Invoke(New MethodInvoker(AddressOf nufy.gp))
                             Invoke(New MethodInvoker(AddressOf ylabel35))
                         End If
                     End If
                 End If
             End If
+nextrule:
+            On Error GoTo -1
         Next
+        On Error Resume Next
 
         reglist.Clear()
 

@@ -38,18 +38,21 @@ Partial Public Class Form1
         oRegKey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\", True)
         If Not Registry.ClassesRoot.OpenSubKey("Folder\Shell\" & contextmenuitem) Is Nothing Then oRegKey.DeleteSubKeyTree(contextmenuitem)
 
-        ' The key returned by CreateSubKey is not kept, so the new key is reopened writable by
+        ' The key returned by CreateSubKey is closed, and the new key is reopened writable by
         ' path before its values are set.
-        oRegKey.CreateSubKey("telvevik_context")
+        oRegKey.CreateSubKey("telvevik_context").Close()
+        oRegKey.Close()
         oRegKey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context", True)
         ' Icon points at the running executable. MUIVerb is the menu text Explorer shows.
         oRegKey.SetValue("Icon", System.Reflection.Assembly.GetEntryAssembly().Location)
         oRegKey.SetValue("MUIVerb", contextmenuitem)
-        oRegKey.CreateSubKey("Command")
+        oRegKey.CreateSubKey("Command").Close()
+        oRegKey.Close()
         oRegKey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context\Command", True)
         ' The empty name sets the key's default value, which is the command Explorer runs.
-        ' Explorer replaces %1 with the selected folder's path.
-        oRegKey.SetValue("", Application.StartupPath & "\shellfolder.exe %1")
+        ' Explorer replaces %1 with the selected folder's path. Both paths are quoted, as either
+        ' may hold spaces.
+        oRegKey.SetValue("", """" & Application.StartupPath & "\shellfolder.exe"" ""%1""")
         oRegKey.Close()
 
         ' The "*" class applies the entry to every file type. Files go to shellfile.exe, while
@@ -57,13 +60,15 @@ Partial Public Class Form1
         zRegKey = Registry.ClassesRoot.OpenSubKey("*\Shell\", True)
         If Not Registry.ClassesRoot.OpenSubKey("*\Shell\" & contextmenuitem) Is Nothing Then zRegKey.DeleteSubKeyTree(contextmenuitem)
 
-        zRegKey.CreateSubKey("telvevik_context")
+        zRegKey.CreateSubKey("telvevik_context").Close()
+        zRegKey.Close()
         zRegKey = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context", True)
         zRegKey.SetValue("Icon", System.Reflection.Assembly.GetEntryAssembly().Location)
         zRegKey.SetValue("MUIVerb", contextmenuitem)
-        zRegKey.CreateSubKey("Command")
+        zRegKey.CreateSubKey("Command").Close()
+        zRegKey.Close()
         zRegKey = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command", True)
-        zRegKey.SetValue("", Application.StartupPath & "\shellfile.exe %1")
+        zRegKey.SetValue("", """" & Application.StartupPath & "\shellfile.exe"" ""%1""")
         zRegKey.Close()
 
         My.Settings.gamemode = False
@@ -181,25 +186,29 @@ Partial Public Class Form1
                 oRegKey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\", True)
                 If Not Registry.ClassesRoot.OpenSubKey("Folder\Shell\" & contextmenuitem) Is Nothing Then oRegKey.DeleteSubKeyTree(contextmenuitem)
 
-                oRegKey.CreateSubKey("telvevik_context")
+                oRegKey.CreateSubKey("telvevik_context").Close()
+                oRegKey.Close()
                 oRegKey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context", True)
                 oRegKey.SetValue("Icon", System.Reflection.Assembly.GetEntryAssembly().Location)
                 oRegKey.SetValue("MUIVerb", contextmenuitem)
-                oRegKey.CreateSubKey("Command")
+                oRegKey.CreateSubKey("Command").Close()
+                oRegKey.Close()
                 oRegKey = Registry.ClassesRoot.OpenSubKey("Folder\Shell\telvevik_context\Command", True)
-                oRegKey.SetValue("", Application.StartupPath & "\shellfolder.exe %1")
+                oRegKey.SetValue("", """" & Application.StartupPath & "\shellfolder.exe"" ""%1""")
                 oRegKey.Close()
 
                 zRegKey = Registry.ClassesRoot.OpenSubKey("*\Shell\", True)
                 If Not Registry.ClassesRoot.OpenSubKey("*\Shell\" & contextmenuitem) Is Nothing Then zRegKey.DeleteSubKeyTree(contextmenuitem)
 
-                zRegKey.CreateSubKey("telvevik_context")
+                zRegKey.CreateSubKey("telvevik_context").Close()
+                zRegKey.Close()
                 zRegKey = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context", True)
                 zRegKey.SetValue("Icon", System.Reflection.Assembly.GetEntryAssembly().Location)
                 zRegKey.SetValue("MUIVerb", contextmenuitem)
-                zRegKey.CreateSubKey("Command")
+                zRegKey.CreateSubKey("Command").Close()
+                zRegKey.Close()
                 zRegKey = Registry.ClassesRoot.OpenSubKey("*\Shell\telvevik_context\Command", True)
-                zRegKey.SetValue("", Application.StartupPath & "\shellfile.exe %1")
+                zRegKey.SetValue("", """" & Application.StartupPath & "\shellfile.exe"" ""%1""")
                 zRegKey.Close()
             End If
             My.Settings.Save()
