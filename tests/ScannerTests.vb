@@ -319,8 +319,6 @@ Public Class ScannerTests
         Const applet = "Software\Microsoft\Windows\CurrentVersion\Applets\Regedit"
         For Each item In {({"HKEY_CURRENT_USER\Software\A", "Registry.Key"}), ({"HKEY_CURRENT_USER\Software\B|Run|x.exe", "Registry.Value"})}
             Registry.CurrentUser.DeleteSubKeyTree(applet, False)
-            ' The regedit a click started has ended (under Mono the name of an ended process throws).
-            Pump(1000)
             F.ListView1.Items.Clear()
             F.ListView1.Items.Add(New ListViewItem(item)).Selected = True
             F.ToolStripMenuItem4.PerformClick()

@@ -173,9 +173,13 @@ Partial Public Class Form1
                     ' the key is set and regedit is relaunched.
                     Dim fakeprocess As Process() = Process.GetProcesses
                     For Each Proses As Process In fakeprocess
-                        If Proses.ProcessName = "regedit" Then
-                            Proses.Kill()
-                        End If
+                        ' A process that has ended since the list was taken is passed over.
+                        Try
+                            If Proses.ProcessName = "regedit" Then
+                                Proses.Kill()
+                            End If
+                        Catch ex As Exception
+                        End Try
                     Next
                     ' CreateSubKey also makes regedit's key where regedit has never run.
                     Dim fakeregedit As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
@@ -188,9 +192,13 @@ Partial Public Class Form1
                     Dim fakemodified() As String = Selecteditems.Text.Split("|")
                     Dim fakeprocess1 As Process() = Process.GetProcesses
                     For Each Proses As Process In fakeprocess1
-                        If Proses.ProcessName = "regedit" Then
-                            Proses.Kill()
-                        End If
+                        ' A process that has ended since the list was taken is passed over.
+                        Try
+                            If Proses.ProcessName = "regedit" Then
+                                Proses.Kill()
+                            End If
+                        Catch ex As Exception
+                        End Try
                     Next
                     Dim fakeregedit1 As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Applets\Regedit")
                     fakeregedit1.SetValue("LastKey", fakemodified(0))
