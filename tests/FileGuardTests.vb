@@ -112,6 +112,30 @@ Public Class FileGuardTests
     End Sub
 
     <Fact>
+    Public Sub AFileWrittenAfterItWasScreenedIsScreenedAgain()
+        Dim drive = Path.Combine(Dir, "drive3")
+        Process.Start("/bin/sh", "-c ""rm -rf '" & drive & "' '" & drive & "\'; mkdir '" & drive & "\' && ln -s '" & drive & "\' '" & drive & "'""").WaitForExit()
+        Dim f = MainForm()
+        Dim old = f.FileSystemWatcher1.Path
+        Dim rtpfs = DirectCast(GetF(f, "rtpfs"), List(Of String))
+        Try
+            f.FileSystemWatcher1.Path = drive & "\"
+            f.FileSystemWatcher1.EnableRaisingEvents = True
+            Dim probe = Drop("late.bin", "late bad " & Now.Ticks)
+            Guard(probe)
+            ' Created empty, screened (and let go: not an executable), then written.
+            File.WriteAllText(Path.Combine(drive, "late.exe"), "")
+            Assert.True(WaitUntil(Function() f.rtpdb.Exists(Function(p) p.EndsWith("late.exe")) AndAlso rtpfs.Count = 0))
+            File.Copy(probe, Path.Combine(drive, "late.exe"), True)
+            Assert.True(WaitUntil(Function() Alert() IsNot Nothing AndAlso Alert().Label4.Text = Alert().cleaned))
+            Assert.False(File.Exists(Path.Combine(drive, "late.exe")))
+        Finally
+            f.FileSystemWatcher1.Path = old
+            Restore(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AskTheUserOffersQuarantineRemoveAndAllowAndEachWorks()
         Dim a = Drop("ask1.exe", "ask one " & Now.Ticks)
         Dim b = Drop("ask2.exe", "ask two " & Now.Ticks)
@@ -171,6 +195,73 @@ Public Class FileGuardTests
             Assert.True(File.Exists(one))
         Finally
             bytelist.Clear() : bytelist.AddRange(saved)
+            Restore(f)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Each file is judged on its own: a signed copy of the program (a pattern in its DOS stub)
+    ''' is spared only while it is as signed; the version string "CompanyName Microsoft
+    ''' Corporation" spares no unsigned file; a .tmp file let go, or a file held open for writing,
+    ''' leaves nothing that flags the next file.
+    ''' </summary>
+    <Fact>
+    Public Sub EachFileIsJudgedByItsOwnIntactContent()
+        Dim ctl = Drop("ctl.exe", "control " & Now.Ticks)
+        Dim f = Guard(ctl)   ' first: the program's profile is where the test root goes
+        Dim work = Path.Combine(Dir, "sign" & Now.Ticks)
+        Directory.CreateDirectory(work)
+        Dim run = Function(exe As String, args As String)
+                      Dim p = Process.Start(New ProcessStartInfo(exe, args) With {.WorkingDirectory = work, .UseShellExecute = False, .RedirectStandardOutput = True})
+                      Dim out = p.StandardOutput.ReadToEnd()
+                      p.WaitForExit()
+                      Assert.True(p.ExitCode = 0, exe & " " & args)
+                      Return out.Trim()
+                  End Function
+        Dim tools = "/usr/lib/mono/4.5/"
+        Dim signed = Path.Combine(work, "signed.exe"), tampered = Path.Combine(work, "tampered.exe")
+        Dim b = File.ReadAllBytes(Path.Combine(AppDir, "Telvevik Personal Guard.exe"))
+        Text.Encoding.ASCII.GetBytes("HEURX").CopyTo(b, &H4E)
+        File.WriteAllBytes(signed, b)
+        run("mono", tools & "makecert.exe -r -n ""CN=Guard Test Root"" -sv root.pvk root.cer")
+        run("mono", tools & "makecert.exe -n ""CN=Guard Test Vendor"" -iv root.pvk -ic root.cer -sv sign.pvk -eku 1.3.6.1.5.5.7.3.3 sign.cer")
+        run("mono", tools & "cert2spc.exe sign.cer root.cer sign.spc")
+        run("mono", tools & "signcode.exe -spc sign.spc -v sign.pvk signed.exe")
+        run("openssl", "x509 -inform DER -in root.cer -out root.pem")
+        Dim trust = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ".mono/new-certs/Trust")
+        Directory.CreateDirectory(trust)
+        Dim root = Path.Combine(trust, run("openssl", "x509 -in root.pem -noout -subject_hash") & ".0")
+        File.Copy(Path.Combine(work, "root.pem"), root, True)
+        b = File.ReadAllBytes(signed)
+        b(&H60) = b(&H60) Xor 1   ' changed after signing, in the stub's text
+        File.WriteAllBytes(tampered, b)
+        Dim tmp = Drop("left.tmp", "not an executable " & Now.Ticks, mz:=False)
+        Dim ms = Drop("ms.exe", String.Concat(("CompanyName" & vbNullChar & vbNullChar & "Microsoft Corporation").Select(Function(c) c & vbNullChar)) & " HEURX " & Now.Ticks)
+        Dim locked = Drop("locked.exe", "locked " & Now.Ticks)
+        Dim bytelist = DirectCast(GetF(f, "bytelist"), List(Of String))
+        Dim saved = bytelist.ToList()
+        Dim nextAlert = Function()
+                            Pump(50)
+                            Assert.True(WaitUntil(Function() Alert() IsNot Nothing AndAlso Alert().Visible))
+                            Return Alert().Label1.Text
+                        End Function
+        Try
+            S.fghlevel = "High" : S.fgexe = True   ' the .tmp file is let go as not an executable
+            bytelist.Clear()
+            bytelist.Add("48-45-55-52-58,Trojan.X")   ' HEURX
+            Using hold As New FileStream(locked, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                Queue(f, tmp, signed, tampered, ms, locked, ctl)
+                Assert.Equal(tampered, nextAlert())
+                Assert.Equal("Heur.Suspicious", Alert().Label3.Text)
+                Alert().Button3.PerformClick()
+                Assert.Equal(ms, nextAlert())
+                Alert().Button3.PerformClick()
+                Assert.Equal(ctl, nextAlert())
+            End Using
+            Assert.True(File.Exists(signed))
+        Finally
+            bytelist.Clear() : bytelist.AddRange(saved)
+            File.Delete(root)
             Restore(f)
         End Try
     End Sub

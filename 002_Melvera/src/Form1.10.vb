@@ -552,8 +552,8 @@ Partial Public Class Form1
 
 #Region "File badge  Check"
     ''' <summary>
-    ''' Returns False for an unsigned file, because CreateFromSignedFile throws. Otherwise it
-    ''' returns the result of the certificate chain check.
+    ''' Returns False for an unsigned file, because CreateFromSignedFile throws, and for a file
+    ''' changed after it was signed. Otherwise it returns the result of the certificate chain check.
     ''' </summary>
     Private Function checkfile(ByVal filep As String)
         Dim cert2 As New System.Security.Cryptography.X509Certificates.X509Certificate2
@@ -561,6 +561,22 @@ Partial Public Class Form1
             Dim cert1 As System.Security.Cryptography.X509Certificates.X509Certificate
             cert1 = System.Security.Cryptography.X509Certificates.X509Certificate.CreateFromSignedFile(filep)
             cert2 = New System.Security.Cryptography.X509Certificates.X509Certificate2(cert1)
+            ' The signature (the PKCS #7 block in the PE certificate table) must be intact, and the
+            ' file digest it signs, at the end of its content, must equal the file's Authenticode
+            ' hash: the file up to that table without the checksum and the table's directory entry.
+            Dim b As Byte() = File.ReadAllBytes(filep)
+            Dim pe As Integer = BitConverter.ToInt32(b, &H3C)
+            Dim dir As Integer = pe + If(BitConverter.ToUInt16(b, pe + 24) = &H20B, 168, 152)
+            Dim table As Integer = BitConverter.ToInt32(b, dir)
+            Dim cms As New System.Security.Cryptography.Pkcs.SignedCms
+            cms.Decode(b.Skip(table + 8).Take(BitConverter.ToInt32(b, dir + 4) - 8).ToArray())
+            cms.CheckSignature(True)
+            Dim hash As System.Security.Cryptography.HashAlgorithm = System.Security.Cryptography.HashAlgorithm.Create(cms.SignerInfos(0).DigestAlgorithm.FriendlyName)
+            hash.TransformBlock(b, 0, pe + 88, Nothing, 0)
+            hash.TransformBlock(b, pe + 92, dir - pe - 92, Nothing, 0)
+            hash.TransformFinalBlock(b, dir + 8, table - dir - 8)
+            Dim signed As Byte() = cms.ContentInfo.Content
+            If Not signed.Skip(signed.Length - hash.Hash.Length).SequenceEqual(hash.Hash) Then Return False
             Return cert2.Verify()
         Catch ex As Exception
             Return False

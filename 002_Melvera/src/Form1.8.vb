@@ -26,7 +26,13 @@ Partial Public Class Form1
                     ' does not end the loop. Execution continues at the next statement, so later
                     ' checks can run with values left over from the failed step.
                     On Error Resume Next
-                    For Each element In rtpfs
+                    ' The watcher handlers add to rtpfs on the UI thread while a pass runs, so the
+                    ' pass goes through a copy taken under the list's lock.
+                    Dim queued() As String
+                    SyncLock rtpfs
+                        queued = rtpfs.ToArray()
+                    End SyncLock
+                    For Each element In queued
                         ' While an alert is showing, rtpalert is True and this worker waits in
                         ' 2-second steps. Only one alert is raised at a time, and the next file is
                         ' not examined until something clears the flag.
@@ -35,7 +41,9 @@ Partial Public Class Form1
                         End While
                         ' The path is recorded as handled before any check runs, so every Continue
                         ' For below still lets it leave the queue after the pass.
-                        rtpremove.Add(element)
+                        SyncLock rtpfs
+                            rtpremove.Add(element)
+                        End SyncLock
                         Dim GBI As Boolean = False
                         Dim crap As Integer = 0
                         Dim bytesize As String
@@ -64,11 +72,14 @@ Partial Public Class Form1
                                     ' Files with these extensions are never screened.
                                     If extension = ".infected" Or extension = ".wid" Or extension = ".ci" Or extension = ".dir" Or extension = ".log" Or extension = ".txt" Or extension = ".db" Then
                                     Else
-                                        ' A .tmp file starts with sigdetect1 set. Unless the
-                                        ' checkfile branch below resets it, the file reaches the
-                                        ' signer alert even when no vendor matched.
+                                        ' A .tmp file starts with sigdetect1 set, any other file
+                                        ' with it clear. Unless the checkfile branch below
+                                        ' resets it, a .tmp file reaches the signer alert even
+                                        ' when no vendor matched.
                                         If extension = ".tmp" Then
                                             sigdetect1 = 1
+                                        Else
+                                            sigdetect1 = 0
                                         End If
                                         Dim info As New FileInfo(element)
                                         Dim size As Long = info.Length
@@ -144,7 +155,11 @@ Partial Public Class Form1
                                                 ' n bytes into 3n − 1 characters, for example bytes
                                                 ' 4D 5A become "4D-5A". A 5 MB file therefore
                                                 ' becomes a string of about 15.7 million characters.
-                                                Dim BA As Byte() = BR.ReadBytes(FL)
+                                                ' BA starts empty for each file, so a file that
+                                                ' cannot be opened or read leaves an empty dump, not
+                                                ' the previous file's.
+                                                Dim BA As Byte() = {}
+                                                BA = BR.ReadBytes(FL)
                                                 byt = BitConverter.ToString(BA)
                                                 BR.Close()
                                                 FS.Close()
@@ -186,7 +201,10 @@ Partial Public Class Form1
                                         Dim md5 As New MD5CryptoServiceProvider
                                         Dim stream As New FileStream(element, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
                                         md5.ComputeHash(stream)
-                                        Dim binary() As Byte = md5.Hash
+                                        ' Likewise an unread file gets an empty hash, not the
+                                        ' previous file's.
+                                        Dim binary() As Byte = {}
+                                        binary = md5.Hash
                                         Dim strb As New StringBuilder
                                         Dim b As Byte
                                         For Each b In binary
@@ -281,8 +299,10 @@ Partial Public Class Form1
                                                         Continue For
                                                     Else
                                                         ' A dump containing this fixed byte sequence
-                                                        ' bypasses the heuristics entirely.
-                                                        If byt.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") Then
+                                                        ' (CompanyName Microsoft Corporation) bypasses
+                                                        ' the heuristics entirely, but only when the file
+                                                        ' is validly signed by that company.
+                                                        If byt.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") AndAlso checkfile(element) AndAlso X509Certificate.CreateFromSignedFile(element).Subject.Contains("O=Microsoft Corporation") Then
                                                         Else
                                                             If sigdetect1 = 0 Then
                                                                 If My.Settings.fgheur Then
@@ -402,14 +422,16 @@ Partial Public Class Form1
                             End If
                         End If
                     Next
-                    ' Handled paths are removed only after the For Each ends, because changing a
-                    ' List while enumerating it throws.
-                    For Each element In rtpremove
-                        If rtpfs.Contains(element) Then
-                            rtpfs.Remove(element)
-                        End If
-                    Next
-                    rtpremove.Clear()
+                    ' Handled paths are removed after the For Each ends, under the list's lock.
+                    ' A path that a watcher queued again while the pass ran stays for the next pass.
+                    SyncLock rtpfs
+                        For Each element In rtpremove
+                            If rtpfs.Contains(element) Then
+                                rtpfs.Remove(element)
+                            End If
+                        Next
+                        rtpremove.Clear()
+                    End SyncLock
                 End If
                 ' This pause applies after a pass whether or not the queue had entries.
                 Thread.Sleep(2000)
@@ -420,23 +442,28 @@ Partial Public Class Form1
     End Sub
 
     Private Sub FileSystemWatcher1_Changed(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs) Handles FileSystemWatcher1.Changed
-        ' rtpdb remembers every path ever queued, so a path already in it is not queued again by
-        ' any of the three watcher handlers. A later change to the same file is therefore not
-        ' rescreened.
-        If rtpdb.Contains(e.FullPath) Then
-        Else
-            rtpfs.Add(e.FullPath)
-            rtpdb.Add(e.FullPath)
-        End If
+        ' A path still waiting in rtpfs (not yet taken by this pass of rtpthread) is not queued
+        ' again by any of the three watcher handlers; once taken, a later change to the same file
+        ' queues it again, so its new content is screened too. rtpdb remembers every path ever
+        ' queued.
+        SyncLock rtpfs
+            If rtpfs.Contains(e.FullPath) And Not rtpremove.Contains(e.FullPath) Then
+            Else
+                rtpfs.Add(e.FullPath)
+                If Not rtpdb.Contains(e.FullPath) Then rtpdb.Add(e.FullPath)
+            End If
+        End SyncLock
 
     End Sub
 
     Private Sub FileSystemWatcher1_Created(ByVal sender As Object, ByVal e As System.IO.FileSystemEventArgs) Handles FileSystemWatcher1.Created
-        If rtpdb.Contains(e.FullPath) Then
-        Else
-            rtpfs.Add(e.FullPath)
-            rtpdb.Add(e.FullPath)
-        End If
+        SyncLock rtpfs
+            If rtpfs.Contains(e.FullPath) And Not rtpremove.Contains(e.FullPath) Then
+            Else
+                rtpfs.Add(e.FullPath)
+                If Not rtpdb.Contains(e.FullPath) Then rtpdb.Add(e.FullPath)
+            End If
+        End SyncLock
 
     End Sub
 
@@ -444,11 +471,13 @@ Partial Public Class Form1
     ''' For a rename, the new full path is the one queued.
     ''' </summary>
     Private Sub FileSystemWatcher1_Renamed(ByVal sender As Object, ByVal e As System.IO.RenamedEventArgs) Handles FileSystemWatcher1.Renamed
-        If rtpdb.Contains(e.FullPath) Then
-        Else
-            rtpfs.Add(e.FullPath)
-            rtpdb.Add(e.FullPath)
-        End If
+        SyncLock rtpfs
+            If rtpfs.Contains(e.FullPath) And Not rtpremove.Contains(e.FullPath) Then
+            Else
+                rtpfs.Add(e.FullPath)
+                If Not rtpdb.Contains(e.FullPath) Then rtpdb.Add(e.FullPath)
+            End If
+        End SyncLock
 
     End Sub
 
