@@ -43,8 +43,7 @@ Public Class BehaviourTests
         Try
             body(f)
         Finally
-            ' Each ended before the next test: the guard looks again only when the number of
-            ' processes changes, so one leaving later could hide that test's new program.
+            ' Each ended before the next test, which then starts its own programs.
             For Each p In started
                 Try
                     If Not p.HasExited Then p.Kill()
@@ -79,12 +78,17 @@ Public Class BehaviourTests
         Return p
     End Function
 
+    ''' <summary>The guard's last look at the processes found those running now (by their ids).</summary>
+    Private Shared Function Seen(f As Melvera.Form1) As Boolean
+        Return CStr(GetF(f, "processcount")) = String.Join(",", Process.GetProcesses.Select(Function(x) x.Id))
+    End Function
+
     ''' <summary>
-    ''' Starts the program at p once the guard has seen the present number of processes (it looks
-    ''' again only when the number changes).
+    ''' Starts the program at p once the guard has looked at the processes running now (it looks
+    ''' again when they change).
     ''' </summary>
     Private Function Run(p As String) As String
-        WaitUntil(Function() CStr(GetF(MainForm(), "processcount")) = CStr(Process.GetProcesses.Length), 6000)
+        WaitUntil(Function() Seen(MainForm()), 6000)
         started.Add(Process.Start(p, "60"))
         Return p
     End Function
@@ -96,9 +100,8 @@ Public Class BehaviourTests
     End Function
 
     ''' <summary>
-    ''' condition, which every 3 s also starts a sleep of the test's own: the guard looks at the
-    ''' processes again only when their number changes, so another program that ends as the test's
-    ''' starts would hide it.
+    ''' condition, which every 3 s also starts a sleep of the test's own, so that the guard looks at
+    ''' the processes again.
     ''' </summary>
     Private Function Nudged(condition As Func(Of Boolean)) As Func(Of Boolean)
         Dim sw = Stopwatch.StartNew()
@@ -282,6 +285,104 @@ Public Class BehaviourTests
               End Sub)
     End Sub
 
+    ''' <summary>A program that starts as another ends is looked at as well.</summary>
+    <Fact>
+    Public Sub ProgramStartedAsAnotherEndsIsChecked()
+        Guard(Sub(f)
+                  Dim p = Make("swap" & Now.Ticks)
+                  File.WriteAllText(Path.Combine(Dir, "cloud.txt"), HashOf(p) & ",5,1")
+                  Run("/bin/sleep")
+                  WaitUntil(Function() Seen(f), 6000)
+                  ' The sleep ends as the program starts: the number of processes stays the same.
+                  Dim old = started.Last
+                  started.Add(Process.Start(p, "60"))
+                  old.Kill() : old.WaitForExit()
+                  Assert.True(WaitUntil(Function() Listed(f, "behdb", p), 8000))
+              End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A sleep started after the program a ends while the cloud answers on a: the guard comes to
+    ''' it when it has exited, and asks the cloud about no hash but those of the files it read.
+    ''' </summary>
+    <Fact>
+    Public Sub ProgramEndingWhileTheGuardLooksIsLeftAlone()
+        Guard(Sub(f)
+                  Dim a = Make("first" & Now.Ticks), hash = HashOf(a), b As Process = Nothing, asked As New List(Of String)
+                  Dim l As New TcpListener(IPAddress.Loopback, 0)
+                  l.Start()
+                  S.cloudscan = "http://127.0.0.1:" & CType(l.LocalEndpoint, IPEndPoint).Port & "/"
+                  l.Stop()
+                  Dim h As New HttpListener
+                  h.Prefixes.Add(S.cloudscan)
+                  h.Start()
+                  Dim t As New Thread(Sub()
+                                          Try
+                                              Do
+                                                  Dim c = h.GetContext()
+                                                  Dim q = New StreamReader(c.Request.InputStream).ReadToEnd()
+                                                  SyncLock asked
+                                                      asked.Add(q)
+                                                  End SyncLock
+                                                  If q.Contains(hash) AndAlso b IsNot Nothing AndAlso Not b.HasExited Then b.Kill() : b.WaitForExit()
+                                                  c.Response.OutputStream.Write(Text.Encoding.ASCII.GetBytes("5,1"), 0, 3)
+                                                  c.Response.Close()
+                                              Loop
+                                          Catch
+                                          End Try
+                                      End Sub) With {.IsBackground = True}
+                  t.Start()
+                  Try
+                      Run(a)
+                      b = Process.Start("/bin/sleep", "60")
+                      started.Add(b)
+                      Assert.True(WaitUntil(Function() Listed(f, "behdb", a)))
+                      Pump(1000)
+                      SyncLock asked
+                          Assert.All(asked, Sub(q) Assert.Matches("^data=[0-9A-F]{32}$", q))
+                      End SyncLock
+                  Finally
+                      h.Close()
+                  End Try
+              End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The first-run check in game mode: a running program that matches a heuristic pattern is
+    ''' not written to the local whitelist.
+    ''' </summary>
+    <Fact>
+    Public Sub FirstRunInGameModeKeepsAHeuristicMatchOffTheWhitelist()
+        Guard(Sub(f)
+                  Dim bytelist = DirectCast(GetF(f, "bytelist"), List(Of String)), saved = bytelist.ToList()
+                  Dim t5 As New Thread(Sub()
+                                       End Sub)
+                  SetF(f, "thread5", t5)
+                  SetF(f, "element", Nothing)
+                  Dim p = Run(Make("heur" & Now.Ticks))
+                  Try
+                      bytelist.Clear()
+                      bytelist.Add("48-45-55-52,Trojan.Heur")
+                      S.gamemode = True
+                      S.first = True
+                      CallM(f, "prepproc")
+                      ' The check has listed the running programs: the program ends and becomes a
+                      ' Windows executable with the pattern ("HEUR").
+                      Assert.True(WaitUntil(Function() GetF(f, "element") IsNot Nothing))
+                      For Each pr In started
+                          pr.Kill()
+                          pr.WaitForExit()
+                      Next
+                      File.WriteAllText(p, "MZ HEUR " & Now.Ticks)
+                      Assert.True(WaitUntil(Function() t5.ThreadState <> System.Threading.ThreadState.Unstarted, 120000))
+                      Assert.DoesNotContain(p, File.ReadAllLines(Path.Combine(AppDir, "localwhitelist.db")))
+                  Finally
+                      bytelist.Clear() : bytelist.AddRange(saved)
+                      S.first = False
+                  End Try
+              End Sub)
+    End Sub
+
     ''' <summary>
     ''' Deletes a value of HKCU Run, or adds one as another program does: in the file Mono keeps the
     ''' key's values in, which a process reads again only after it closed the key (no key of this
@@ -313,23 +414,24 @@ Public Class BehaviourTests
                   Dim kept = "behkeep" & Now.Ticks, gone = "behgone" & Now.Ticks
                   Try
                       ' Two rounds of the guard (each new process starts one): it has looked at
-                      ' the key before the values come.
+                      ' the key before the values come. The data are Windows commands, whose path
+                      ' the guard takes up to the first "/".
                       Run("/bin/sleep") : Run("/bin/sleep")
-                      WaitUntil(Function() CStr(GetF(f, "processcount")) = CStr(Process.GetProcesses.Length), 6000)
-                      SetRun(kept, "/opt/" & kept & " /silent")
-                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/" & kept & " /silent") IsNot Nothing))
-                      Dim a = Alert(Of Melvera.startalert)("/opt/" & kept & " /silent")
+                      WaitUntil(Function() Seen(f), 6000)
+                      SetRun(kept, "\opt\" & kept & " /silent")
+                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("\opt\" & kept & " /silent") IsNot Nothing))
+                      Dim a = Alert(Of Melvera.startalert)("\opt\" & kept & " /silent")
                       Assert.Equal(kept, a.TextBox2.Text)
                       Assert.Equal("2", a.regkey)
                       a.Button3.PerformClick()
                       Assert.True(a.IsDisposed)
                       Assert.False(f.startupalertb)
 
-                      SetRun(gone, "/opt/" & gone)
-                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("/opt/" & gone) IsNot Nothing))
-                      Alert(Of Melvera.startalert)("/opt/" & gone).Button2.PerformClick()
+                      SetRun(gone, "\opt\" & gone)
+                      Assert.True(WaitUntil(Function() Alert(Of Melvera.startalert)("\opt\" & gone) IsNot Nothing))
+                      Alert(Of Melvera.startalert)("\opt\" & gone).Button2.PerformClick()
                       Assert.Null(GetRun(gone))
-                      Assert.Equal("/opt/" & kept & " /silent", GetRun(kept))
+                      Assert.Equal("\opt\" & kept & " /silent", GetRun(kept))
                   Finally
                       SetRun(kept, Nothing)
                       SetRun(gone, Nothing)
@@ -348,22 +450,37 @@ Public Class BehaviourTests
                                                        End Using
                                                    End Function
                   Try
-                      f.localwhitelist.Add(listed)
-                      SetRun(listed, "/opt/" & listed)
+                      f.localwhitelist.Add("\opt\" & listed)
+                      SetRun(listed, "\opt\" & listed)
                       Assert.True(WaitUntil(looked))
                       S.gamemode = True
-                      SetRun(quiet, "/opt/" & quiet)
+                      SetRun(quiet, "\opt\" & quiet)
                       Pump(5000)
-                      Assert.Null(Alert(Of Melvera.startalert)("/opt/" & listed))
-                      Assert.Null(Alert(Of Melvera.startalert)("/opt/" & quiet))
+                      Assert.Null(Alert(Of Melvera.startalert)("\opt\" & listed))
+                      Assert.Null(Alert(Of Melvera.startalert)("\opt\" & quiet))
                   Finally
-                      f.localwhitelist.Remove(listed)
+                      f.localwhitelist.Remove("\opt\" & listed)
                       SetRun(listed, Nothing)
                       SetRun(quiet, Nothing)
                       ' The guard looks only when the number of values changes: let it see the
                       ' number again, so that the next test's new value is a change.
                       S.gamemode = False
                       WaitUntil(looked, 6000)
+                  End Try
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RunValueIsCheckedByTheProgramItStarts()
+        Guard(Sub(f)
+                  Dim name = "behdata" & Now.Ticks, p = Make(name), data = p.Replace("/", "\")
+                  DirectCast(GetF(f, "whitelist"), List(Of String)).Add(HashOf(p))
+                  Try
+                      SetRun(name, data)
+                      Assert.True(WaitUntil(Function() Listed(f, "localwhitelist", data)))
+                      Assert.Null(Alert(Of Melvera.startalert)(data))
+                  Finally
+                      SetRun(name, Nothing)
                   End Try
               End Sub)
     End Sub

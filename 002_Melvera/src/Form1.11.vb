@@ -111,6 +111,7 @@ Partial Public Class Form1
 
                 Dim info As IO.FileInfo = New IO.FileInfo(item)
                 Dim numBytes As Long = info.Length
+                byt = ""
                 reader = New IO.FileStream(item, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 Dim bin As IO.BinaryReader = New IO.BinaryReader(reader)
                 Dim bytess As Byte() = bin.ReadBytes(CType(numBytes, Integer))
@@ -197,10 +198,10 @@ Partial Public Class Form1
                                         If bytes(1) = vbNullString Then
                                         Else
                                             If bytelist(i).ToLower.Contains("adware") Then
+                                                localways.Remove(item)
                                                 If My.Settings.gamemode = False Then
 
                                                     rtpalert = True
-                                                    localways.Remove(item)
                                                     Invoke(New myDelegate(AddressOf adware2))
                                                     Invoke(New myDelegate(AddressOf rtpalert5))
                                                     Invoke(New myDelegate(AddressOf rtpalerttab))
@@ -209,9 +210,9 @@ Partial Public Class Form1
                                                 End If
                                             Else
                                                 If checkfile(item) = False Then
+                                                    localways.Remove(item)
                                                     If My.Settings.gamemode = False Then
                                                         rtpalert = True
-                                                        localways.Remove(item)
                                                         Invoke(New myDelegate(AddressOf adware4))
                                                         Invoke(New myDelegate(AddressOf rtpalert7))
 
