@@ -266,8 +266,8 @@ Partial Public Class Form1
             Catch ex As Exception
                 If IO.File.Exists(virus) Then
                     ' The fallback keeps the same quarantine target name that was already written
-                    ' to the log.
-                    MoveFileEx(virus, neww, 4)
+                    ' to the log; flag 1 lets the move at restart replace the copy already made.
+                    MoveFileEx(virus, neww, 5)
                     rtpdb.Add(Label1.Text)
                     rebootneed.Show()
                 End If

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Net
 Imports System.Text
-Imports System.Text.RegularExpressions
 Imports System.Runtime.InteropServices.Marshal
 Imports System.Threading
 Imports Microsoft.Win32
@@ -23,8 +22,11 @@ Partial Public Class Form1
                                 If My.Settings.fileguard = True Then
                                     If Not localwhitelist.Contains(prc.MainModule.FileName) Then
                                         If Not rtpdb.Contains(prc.MainModule.FileName) Then
-                                            rtpfs.Add(prc.MainModule.FileName)
-                                            rtpdb.Add(prc.MainModule.FileName)
+                                            ' Under the lock the file guard's worker and the watchers use.
+                                            SyncLock rtpfs
+                                                rtpfs.Add(prc.MainModule.FileName)
+                                                rtpdb.Add(prc.MainModule.FileName)
+                                            End SyncLock
                                         End If
                                     End If
                                 End If
@@ -143,7 +145,7 @@ Partial Public Class Form1
                             processes = wmi.ExecQuery("Select * From Win32_Process where name = 'wscript.exe'")
                             For Each scriptprocess In processes
                                 Dim cmd As String = scriptprocess.CommandLine
-                                Dim cmds As String() = Regex.Matches(cmd, """[^""]*""|\S+").Cast(Of Match).Select(Function(m) m.Value.Trim("""")).Where(Function(a) Not a.StartsWith("//")).ToArray
+                                Dim cmds As String() = RegularExpressions.Regex.Matches(cmd, """[^""]*""|\S+").Cast(Of RegularExpressions.Match).Select(Function(m) m.Value.Trim("""")).Where(Function(a) Not a.StartsWith("//")).ToArray
                                 If Not localwhitelist.Contains(cmds(1)) Then
                                     If Not behdb.Contains(cmds(1)) Then
                                         Dim dts = My.Computer.FileSystem.GetFileInfo(cmds(1))

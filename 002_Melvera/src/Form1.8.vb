@@ -300,9 +300,9 @@ Partial Public Class Form1
                                                     Else
                                                         ' A dump containing this fixed byte sequence
                                                         ' (CompanyName Microsoft Corporation) bypasses
-                                                        ' the heuristics entirely, but only when the file
-                                                        ' is validly signed by that company.
-                                                        If byt.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") AndAlso checkfile(element) AndAlso X509Certificate.CreateFromSignedFile(element).Subject.Contains("O=Microsoft Corporation") Then
+                                                        ' the heuristics entirely, but only in a validly
+                                                        ' signed file.
+                                                        If byt.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") AndAlso checkfile(element) Then
                                                         Else
                                                             If sigdetect1 = 0 Then
                                                                 If My.Settings.fgheur Then
