@@ -129,6 +129,22 @@ Public Class ScannerTests
         Assert.Equal(0, F.Controls.GetChildIndex(F.threatstab))
     End Sub
 
+    ''' <summary>
+    ''' Each file is judged on its own content: the version string "CompanyName Microsoft
+    ''' Corporation" spares no unsigned file, and a file held open for writing, scanned after one
+    ''' with a pattern, is not judged by that file's bytes.
+    ''' </summary>
+    <Fact>
+    Public Sub EachScannedFileIsJudgedByItsOwnContent()
+        Dim ms = MakeFile("ms.exe", String.Concat(("CompanyName" & vbNullChar & vbNullChar & "Microsoft Corporation").Select(Function(c) c & vbNullChar)) & " HARMLESS-TEST-PATTERN", mz:=True)
+        Dim locked = MakeFile("locked.exe", "locked", mz:=True)
+        Dbs(heur:={Hex("HARMLESS-TEST-PATTERN") & ",Heur.TestPattern"})
+        Assert.Equal("Heur.TestPattern", Custom(ms)(ms))
+        Using hold As New FileStream(locked, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Assert.False(Custom(locked).ContainsKey(locked))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CustomScanOfOneFileQueuesJustThatFile()
         Dim bad = MakeFile("one.bin", "harmless single file")

@@ -111,10 +111,11 @@ Partial Public Class Form1
 
                 Dim info As IO.FileInfo = New IO.FileInfo(item)
                 Dim numBytes As Long = info.Length
-                byt = ""
                 reader = New IO.FileStream(item, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 Dim bin As IO.BinaryReader = New IO.BinaryReader(reader)
-                Dim bytess As Byte() = bin.ReadBytes(CType(numBytes, Integer))
+                ' Empty for each file, so a file that cannot be read leaves no earlier file's bytes.
+                Dim bytess As Byte() = {}
+                bytess = bin.ReadBytes(CType(numBytes, Integer))
                 byt = BitConverter.ToString(bytess)
 
                 bin.Close()

@@ -139,7 +139,10 @@ Partial Public Class Form1
                     Dim numBytes As Long = filez.Length
                     Dim readstream As New FileStream(nuf.fk, FileMode.Open, FileAccess.Read, FileShare.Read)
                     Dim br As New BinaryReader(readstream)
-                    Dim data As Byte() = br.ReadBytes(CInt(numBytes))
+                    ' data starts empty for each file, so a file that cannot be opened or read
+                    ' leaves an empty dump, not the previous file's.
+                    Dim data As Byte() = {}
+                    data = br.ReadBytes(CInt(numBytes))
 
                     ' Each byte becomes two uppercase hex digits joined by hyphens, e.g. bytes 4D
                     ' 5A 90 give "4D-5A-90". Every heuristic pattern and header test must use this
@@ -185,7 +188,8 @@ Partial Public Class Form1
                 Dim md5 As New MD5CryptoServiceProvider()
                 Dim fs As New System.IO.FileStream(nuf.fk, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read, 8192)
                 md5.ComputeHash(fs)
-                Dim hash As Byte() = md5.Hash
+                Dim hash As Byte() = {}
+                hash = md5.Hash
                 Dim stringBuilder As New StringBuilder()
                 For Each b As Byte In hash
 
@@ -246,7 +250,7 @@ Partial Public Class Form1
                         If My.Settings.scanheur = True Then
                             If bytedetect = True Then
                                 If File.Exists(nuf.fk) Then
-                                    If Not bytes.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") Then  'CompanyNameMicrosoft Corporation ----- informations
+                                    If Not (bytes.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") AndAlso checkfile(nuf.fk)) Then  'CompanyNameMicrosoft Corporation ----- informations, in a validly signed file
                                         Dim countbytes = 0
                                         ' Each bytelist entry is comma separated: the hex pattern
                                         ' in the same "XX-XX" form first, then a name. countbytes
