@@ -50,6 +50,14 @@ Public Class FileGuardTests
         End SyncLock
     End Sub
 
+    ' A watched stand-in drive: Mono's watcher joins its path ("<SystemDrive>\") and the file name
+    ' as they are, so it is a folder named "<name>\" with <name> a link to it (see the report).
+    Private Function StandInDrive(name As String) As String
+        Dim drive = Path.Combine(Dir, name)
+        Process.Start("/bin/sh", "-c ""rm -rf '" & drive & "' '" & drive & "\'; mkdir '" & drive & "\' && ln -s '" & drive & "\' '" & drive & "'""").WaitForExit()
+        Return drive
+    End Function
+
     ''' <summary>Closes an alert left open and restores the settings a test changed.</summary>
     Private Sub Restore(f As Melvera.Form1)
         If Alert() IsNot Nothing Then Alert().Close()
@@ -61,10 +69,7 @@ Public Class FileGuardTests
 
     <Fact>
     Public Sub KnownBadFileCreatedInTheWatchedFolderIsCleanedAndShown()
-        ' Mono's watcher joins its path ("<SystemDrive>\") and the file name as they are, so the
-        ' stand-in drive is a folder named "<name>\" with <name> a link to it (see the report).
-        Dim drive = Path.Combine(Dir, "drive")
-        Process.Start("/bin/sh", "-c ""rm -rf '" & drive & "' '" & drive & "\'; mkdir '" & drive & "\' && ln -s '" & drive & "\' '" & drive & "'""").WaitForExit()
+        Dim drive = StandInDrive("drive")
         Dim f = MainForm()
         Dim old = f.FileSystemWatcher1.Path
         Try
@@ -90,8 +95,7 @@ Public Class FileGuardTests
 
     <Fact>
     Public Sub RenamedFileIsScreenedUnderItsNewNameAndRemoved()
-        Dim drive = Path.Combine(Dir, "drive2")
-        Process.Start("/bin/sh", "-c ""rm -rf '" & drive & "' '" & drive & "\'; mkdir '" & drive & "\' && ln -s '" & drive & "\' '" & drive & "'""").WaitForExit()
+        Dim drive = StandInDrive("drive2")
         Dim f = MainForm()
         Dim old = f.FileSystemWatcher1.Path
         Try
@@ -113,8 +117,7 @@ Public Class FileGuardTests
 
     <Fact>
     Public Sub AFileWrittenAfterItWasScreenedIsScreenedAgain()
-        Dim drive = Path.Combine(Dir, "drive3")
-        Process.Start("/bin/sh", "-c ""rm -rf '" & drive & "' '" & drive & "\'; mkdir '" & drive & "\' && ln -s '" & drive & "\' '" & drive & "'""").WaitForExit()
+        Dim drive = StandInDrive("drive3")
         Dim f = MainForm()
         Dim old = f.FileSystemWatcher1.Path
         Dim rtpfs = DirectCast(GetF(f, "rtpfs"), List(Of String))

@@ -13,9 +13,10 @@ Partial Public Class Form1
         Do
             If My.Settings.fileguard = True Or My.Settings.behguard = True Then
                 Dim obj = Process.GetProcesses
-                If String.Join(",", obj.Select(Function(x) x.Id)) = processcount Then
+                Dim ids As String = String.Join(",", obj.Select(Function(x) x.Id))
+                If ids = processcount Then
                 Else
-                    processcount = String.Join(",", obj.Select(Function(x) x.Id))
+                    processcount = ids
                     For Each prc As Process In obj
                         Try
                             If Not prc.MainModule.FileName = Nothing Then
