@@ -2,7 +2,7 @@ Imports System.Security.Cryptography
 Imports Microsoft.Win32
 
 ''' <summary>
-''' The scanner (Form1.6.vb, Form1.Scan.vb, ScanClasses.vb): quick, full and custom scans, the
+''' The scanner (Form1.Scanner.vb, Form1.Scan.vb, ScanClasses.vb): quick, full and custom scans, the
 ''' registry scan, the threat list and its actions, pause/resume/cancel, the scan log and the
 ''' scheduled scan, then the scanner's rules. Test files are harmless files made here; the
 ''' databases are written beside the program and restored afterwards.
