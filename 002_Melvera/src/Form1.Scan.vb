@@ -238,82 +238,8 @@ Partial Public Class Form1
 #End Region
 
 #Region "Scanner UI steps"
-    ''' <summary>The threat count after a detection (scanner and regscan).</summary>
-    Private Sub ylabel()
-        threats.Text = ListView1.Items.Count
-    End Sub
-    Private Sub ylabel3()
-        ylabel()
-    End Sub
-    Private Sub ylabel4()
-        ylabel()
-    End Sub
-    Private Sub ylabel5()
-        ylabel()
-    End Sub
-    Private Sub ylabel6()
-        ylabel()
-    End Sub
-    Private Sub ylabel7()
-        ylabel()
-    End Sub
-    Private Sub ylabel8()
-        ylabel()
-    End Sub
-    Private Sub ylabel9()
-        ylabel()
-    End Sub
-    Private Sub ylabel10()
-        ylabel()
-    End Sub
-    Private Sub ylabel11()
-        ylabel()
-    End Sub
-    Private Sub ylabel12()
-        ylabel()
-    End Sub
-    Private Sub ylabel13()
-        ylabel()
-    End Sub
-    Private Sub ylabel14()
-        ylabel()
-    End Sub
-    Private Sub ylabel15()
-        ylabel()
-    End Sub
-    Private Sub ylabel26()
-        ylabel()
-    End Sub
-    Private Sub ylabel27()
-        ylabel()
-    End Sub
-    Private Sub ylabel28()
-        ylabel()
-    End Sub
-    Private Sub ylabel29()
-        ylabel()
-    End Sub
-    Private Sub ylabel30()
-        ylabel()
-    End Sub
-    Private Sub ylabel31()
-        ylabel()
-    End Sub
-    Private Sub ylabel32()
-        ylabel()
-    End Sub
-    Private Sub ylabel33()
-        ylabel()
-    End Sub
-    Private Sub ylabel34()
-        ylabel()
-    End Sub
-    Private Sub ylabel35()
-        ylabel()
-    End Sub
-
     ''' <summary>The queue is complete and the files are scanned from here: pause is possible.</summary>
-    Private Sub ylabel1()
+    Private Sub scanqueued()
         ' Not after a cancel during the file listing or the registry scan.
         If isscanning = False Then Exit Sub
         Button6.Text = scanning
@@ -322,39 +248,40 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>regscan starts.</summary>
-    Private Sub ylabel25()
+    Private Sub showregistryscan()
         TextBox1.Text = Registryscan
     End Sub
 
     ' The end of the scan: Timer1 has stopped, so the last values are shown here.
-    Private Sub ylabel16()
+    Private Sub showcomplete()
         TextBox1.Text = Complete
     End Sub
-    Private Sub ylabel17()
+    Private Sub fillprogress()
         ProgressBar2.Maximum = scannerlist.Count
         ProgressBar2.Value = ProgressBar2.Maximum
     End Sub
-    Private Sub ylabel18()
+    Private Sub showscannedcount()
         files.Text = scanned
     End Sub
-    Private Sub ylabel19()
+    ''' <summary>The threat count, after each detection (scanner and regscan) and at the end.</summary>
+    Private Sub showthreatcount()
         threats.Text = ListView1.Items.Count
     End Sub
-    Private Sub ylabel20()
+    Private Sub showscantime()
         timesec.Text = watch.Elapsed.ToString("hh\:mm\:ss")
     End Sub
-    Private Sub ylabel21()
+    Private Sub resetpausebutton()
         Button14.Enabled = False
         Button14.Text = pause
     End Sub
-    Private Sub ylabel22()
+    Private Sub disablecancel()
         Button10.Enabled = False
     End Sub
-    Private Sub ylabel23()
+    Private Sub resetscanbutton()
         Button6.Text = runascan
     End Sub
     ''' <summary>The scan is over (isscanning cleared): the threats found are shown.</summary>
-    Private Sub ylabel24()
+    Private Sub showthreatstab()
         If ListView1.Items.Count > 0 Then
             threatstab.BringToFront()
         End If

@@ -35,7 +35,7 @@ Partial Public Class Form1
                 End If
             End If
         Next
-        Invoke(New MethodInvoker(AddressOf ylabel1))
+        Invoke(New MethodInvoker(AddressOf scanqueued))
 
         For Each item In scannerlist
             ' Button10 (Cancel Scan) sets cancelbtn: the scan ends before the next file.
@@ -43,29 +43,29 @@ Partial Public Class Form1
                 cancelbtn = False
                 Exit Sub
             End If
-            Dim nuf As New g With {
-                .fk = item,
-                .fm = Me
+            Dim scanfile As New ScannedFile With {
+                .filepath = item,
+                .form = Me
             }
 
-            viruss = nuf.fk
+            viruss = scanfile.filepath
             Dim bytedetect = False
             Dim virusfound = False
             Dim detected = 0
             Dim vendversiondetected = 0
             Dim bytefound = False
 
-            Dim extension = Path.GetExtension(nuf.fk).ToLower
+            Dim extension = Path.GetExtension(scanfile.filepath).ToLower
             ' This counts every queued file, including those skipped afterwards as whitelisted,
             ' quarantined or oversized.
             scanned += 1
-            If localwhitelist.Contains(nuf.fk) Then
+            If localwhitelist.Contains(scanfile.filepath) Then
                 Continue For
             End If
             If dirdb.Count <> 0 Then
                 For Each itemy In dirdb
                     If itemy <> "" Then
-                        If nuf.fk.StartsWith(itemy) Then
+                        If scanfile.filepath.StartsWith(itemy) Then
                             vendversiondetected = 1
                             Exit For
                         End If
@@ -79,7 +79,7 @@ Partial Public Class Form1
                 Continue For
 
             End If
-            Dim info As New IO.FileInfo(nuf.fk)
+            Dim info As New IO.FileInfo(scanfile.filepath)
             Dim size = info.Length
             ' A file of length 0 holds nothing to find, and a link has length 0 on Windows. Under
             ' Mono device and /proc files report 0 and links (/dev/stdin, /dev/fd) the length of
@@ -132,12 +132,12 @@ Partial Public Class Form1
                     bytedetect = True
                 End If
             End If
-            If File.Exists(nuf.fk) Then
+            If File.Exists(scanfile.filepath) Then
                 If bytedetect = True Then
 
-                    Dim filez As New FileInfo(nuf.fk)
+                    Dim filez As New FileInfo(scanfile.filepath)
                     Dim numBytes As Long = filez.Length
-                    Dim readstream As New FileStream(nuf.fk, FileMode.Open, FileAccess.Read, FileShare.Read)
+                    Dim readstream As New FileStream(scanfile.filepath, FileMode.Open, FileAccess.Read, FileShare.Read)
                     Dim br As New BinaryReader(readstream)
                     ' data starts empty for each file, so a file that cannot be opened or read
                     ' leaves an empty dump, not the previous file's.
@@ -186,7 +186,7 @@ Partial Public Class Form1
                 End If
 
                 Dim md5 As New MD5CryptoServiceProvider()
-                Dim fs As New System.IO.FileStream(nuf.fk, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read, 8192)
+                Dim fs As New System.IO.FileStream(scanfile.filepath, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read, 8192)
                 md5.ComputeHash(fs)
                 Dim hash As Byte() = {}
                 hash = md5.Hash
@@ -207,23 +207,23 @@ Partial Public Class Form1
                 If whitelist.Contains(stringBuilder.ToString) Then
                     bytes = ""
                 Else
-                    nuf.fl = ""
-                    If checkfile(nuf.fk) = True Then
+                    scanfile.vendor = ""
+                    If checkfile(scanfile.filepath) = True Then
 
                         ' malvendor lines are "subject-text|detection-name". The first entry whose
                         ' text appears anywhere in the signer's subject wins. Its name goes into
-                        ' nuf.fl.
+                        ' scanfile.vendor.
                         For i = 0 To malvendor.Count - 1
 
                             Dim linev = malvendor(i)
                             Dim parts() As String = linev.Split("|")
                             '========Compare the subject of the file's signing certificate with the vendor list====
-                            Dim cer As System.Security.Cryptography.X509Certificates.X509Certificate = System.Security.Cryptography.X509Certificates.X509Certificate.CreateFromSignedFile(nuf.fk)
+                            Dim cer As System.Security.Cryptography.X509Certificates.X509Certificate = System.Security.Cryptography.X509Certificates.X509Certificate.CreateFromSignedFile(scanfile.filepath)
                             Dim certificate As New System.Security.Cryptography.X509Certificates.X509Certificate2(cer)
                             Dim subjectname As String = certificate.SubjectName.Name()
                             If subjectname.Contains(parts(0)) Then
                                 detected = 1
-                                nuf.fl = parts(1)
+                                scanfile.vendor = parts(1)
                                 Exit For
 
                             End If
@@ -242,15 +242,15 @@ Partial Public Class Form1
 
 
 
-                        Invoke(New MethodInvoker(AddressOf nuf.fn))
-                        Invoke(New MethodInvoker(AddressOf ylabel))
+                        Invoke(New MethodInvoker(AddressOf scanfile.reportvendor))
+                        Invoke(New MethodInvoker(AddressOf showthreatcount))
 
                     End If
                     If detected = 0 Then
                         If My.Settings.scanheur = True Then
                             If bytedetect = True Then
-                                If File.Exists(nuf.fk) Then
-                                    If Not (bytes.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") AndAlso checkfile(nuf.fk)) Then  'CompanyNameMicrosoft Corporation ----- informations, in a validly signed file
+                                If File.Exists(scanfile.filepath) Then
+                                    If Not (bytes.Contains("43-00-6F-00-6D-00-70-00-61-00-6E-00-79-00-4E-00-61-00-6D-00-65-00-00-00-00-00-4D-00-69-00-63-00-72-00-6F-00-73-00-6F-00-66-00-74-00-20-00-43-00-6F-00-72-00-70-00-6F-00-72-00-61-00-74-00-69-00-6F-00-6E") AndAlso checkfile(scanfile.filepath)) Then  'CompanyNameMicrosoft Corporation ----- informations, in a validly signed file
                                         Dim countbytes = 0
                                         ' Each bytelist entry is comma separated: the hex pattern
                                         ' in the same "XX-XX" form first, then a name. countbytes
@@ -259,14 +259,14 @@ Partial Public Class Form1
                                         ' any other level on the first. A match whose second field
                                         ' is empty adds to the count but never reports.
                                         For i = 0 To bytelist.Count - 1
-                                            Dim nufy As New g.h With {
-                            .fr = nuf
+                                            Dim match As New ScannedFile.PatternMatch With {
+                            .file = scanfile
                         }
-                                            nufy.fq = bytelist(i).Split(",")
-                                            If bytes.Contains(nufy.fq(0)) Then
+                                            match.entry = bytelist(i).Split(",")
+                                            If bytes.Contains(match.entry(0)) Then
                                                 countbytes += 1
 
-                                                If nufy.fq(1) <> "" Then
+                                                If match.entry(1) <> "" Then
                                                     ' When the hash already matched and the entry is not
                                                     ' marked suspicious, the heuristic report sets
                                                     ' bytefound. That replaces the hash report below, so
@@ -278,23 +278,23 @@ Partial Public Class Form1
                                                             If Not bytelist(i).ToLower.Contains("suspicious") Then
                                                                 If My.Settings.scanhlevel = "Low" Then
                                                                     If countbytes > 2 Then
-                                                                        Invoke(New MethodInvoker(AddressOf nufy.fs))
-                                                                        Invoke(New MethodInvoker(AddressOf ylabel3))
+                                                                        Invoke(New MethodInvoker(AddressOf match.report))
+                                                                        Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                         bytefound = True
                                                                         Exit For
                                                                     End If
                                                                 ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                     If countbytes > 1 Then
-                                                                        Invoke(New MethodInvoker(AddressOf nufy.ft))
-                                                                        Invoke(New MethodInvoker(AddressOf ylabel4))
+                                                                        Invoke(New MethodInvoker(AddressOf match.report))
+                                                                        Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                         bytefound = True
 
                                                                         Exit For
                                                                     End If
 
                                                                 Else
-                                                                    Invoke(New MethodInvoker(AddressOf nufy.fu))
-                                                                    Invoke(New MethodInvoker(AddressOf ylabel5))
+                                                                    Invoke(New MethodInvoker(AddressOf match.report))
+                                                                    Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                     bytefound = True
 
                                                                     Exit For
@@ -305,21 +305,21 @@ Partial Public Class Form1
                                                             If My.Settings.scanhlevel = "Low" Then
                                                                 If countbytes > 2 Then
 
-                                                                    Invoke(New MethodInvoker(AddressOf nufy.fv))
-                                                                    Invoke(New MethodInvoker(AddressOf ylabel6))
+                                                                    Invoke(New MethodInvoker(AddressOf match.report))
+                                                                    Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                     Exit For
                                                                 End If
                                                             ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                 If countbytes > 1 Then
-                                                                    Invoke(New MethodInvoker(AddressOf nufy.fw))
-                                                                    Invoke(New MethodInvoker(AddressOf ylabel7))
+                                                                    Invoke(New MethodInvoker(AddressOf match.report))
+                                                                    Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                     Exit For
                                                                 End If
 
                                                             Else
 
-                                                                Invoke(New MethodInvoker(AddressOf nufy.fx))
-                                                                Invoke(New MethodInvoker(AddressOf ylabel8))
+                                                                Invoke(New MethodInvoker(AddressOf match.report))
+                                                                Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                 Exit For
                                                             End If
                                                         End If
@@ -327,29 +327,29 @@ Partial Public Class Form1
                                                         ' Non-adware patterns are only tested on files that
                                                         ' checkfile rejects. checkfile is called again on
                                                         ' every such match.
-                                                        If checkfile(nuf.fk) = False Then
+                                                        If checkfile(scanfile.filepath) = False Then
                                                             If virusfound = True Then
                                                                 If Not bytelist(i).ToLower.Contains("suspicious") Then
                                                                     If My.Settings.scanhlevel = "Low" Then
                                                                         If countbytes > 2 Then
-                                                                            Invoke(New MethodInvoker(AddressOf nufy.fy))
-                                                                            Invoke(New MethodInvoker(AddressOf ylabel9))
+                                                                            Invoke(New MethodInvoker(AddressOf match.report))
+                                                                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                             bytefound = True
 
                                                                             Exit For
                                                                         End If
                                                                     ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                         If countbytes > 1 Then
-                                                                            Invoke(New MethodInvoker(AddressOf nufy.fz))
-                                                                            Invoke(New MethodInvoker(AddressOf ylabel10))
+                                                                            Invoke(New MethodInvoker(AddressOf match.report))
+                                                                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                             bytefound = True
 
                                                                             Exit For
                                                                         End If
 
                                                                     Else
-                                                                        Invoke(New MethodInvoker(AddressOf nufy.ga))
-                                                                        Invoke(New MethodInvoker(AddressOf ylabel11))
+                                                                        Invoke(New MethodInvoker(AddressOf match.report))
+                                                                        Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                         bytefound = True
 
                                                                         Exit For
@@ -358,20 +358,20 @@ Partial Public Class Form1
                                                             Else
                                                                 If My.Settings.scanhlevel = "Low" Then
                                                                     If countbytes > 2 Then
-                                                                        Invoke(New MethodInvoker(AddressOf nufy.gb))
-                                                                        Invoke(New MethodInvoker(AddressOf ylabel12))
+                                                                        Invoke(New MethodInvoker(AddressOf match.report))
+                                                                        Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                         Exit For
                                                                     End If
                                                                 ElseIf My.Settings.scanhlevel = "Medium" Then
                                                                     If countbytes > 1 Then
-                                                                        Invoke(New MethodInvoker(AddressOf nufy.gc))
-                                                                        Invoke(New MethodInvoker(AddressOf ylabel13))
+                                                                        Invoke(New MethodInvoker(AddressOf match.report))
+                                                                        Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                         Exit For
                                                                     End If
 
                                                                 Else
-                                                                    Invoke(New MethodInvoker(AddressOf nufy.gd))
-                                                                    Invoke(New MethodInvoker(AddressOf ylabel14))
+                                                                    Invoke(New MethodInvoker(AddressOf match.report))
+                                                                    Invoke(New MethodInvoker(AddressOf showthreatcount))
                                                                     Exit For
                                                                 End If
                                                             End If
@@ -400,13 +400,13 @@ Partial Public Class Form1
                     Else
                         If virusfound = True Then
                             If My.Settings.cleanauto = True Then
-                                dela(nuf.fk)
+                                dela(scanfile.filepath)
                                 Threading.Thread.Sleep(50)
-                                Invoke(New MethodInvoker(AddressOf nuf.fo))
+                                Invoke(New MethodInvoker(AddressOf scanfile.reportquarantined))
                             Else
 
-                                Invoke(New MethodInvoker(AddressOf nuf.fp))
-                                Invoke(New MethodInvoker(AddressOf ylabel15))
+                                Invoke(New MethodInvoker(AddressOf scanfile.reporthash))
+                                Invoke(New MethodInvoker(AddressOf showthreatcount))
 
                             End If
                             bytes = ""
@@ -420,14 +420,14 @@ Partial Public Class Form1
 
         Next
         Invoke(New MethodInvoker(AddressOf Timer1.Stop))
-        Invoke(New MethodInvoker(AddressOf ylabel16))
-        Invoke(New MethodInvoker(AddressOf ylabel17))
-        Invoke(New MethodInvoker(AddressOf ylabel18))
-        Invoke(New MethodInvoker(AddressOf ylabel19))
-        Invoke(New MethodInvoker(AddressOf ylabel20))
-        Invoke(New MethodInvoker(AddressOf ylabel21))
-        Invoke(New MethodInvoker(AddressOf ylabel22))
-        Invoke(New MethodInvoker(AddressOf ylabel23))
+        Invoke(New MethodInvoker(AddressOf showcomplete))
+        Invoke(New MethodInvoker(AddressOf fillprogress))
+        Invoke(New MethodInvoker(AddressOf showscannedcount))
+        Invoke(New MethodInvoker(AddressOf showthreatcount))
+        Invoke(New MethodInvoker(AddressOf showscantime))
+        Invoke(New MethodInvoker(AddressOf resetpausebutton))
+        Invoke(New MethodInvoker(AddressOf disablecancel))
+        Invoke(New MethodInvoker(AddressOf resetscanbutton))
 
         ' The queue and the directory rules are emptied so that the next scan starts from nothing.
         scannerlist.Clear()
@@ -442,7 +442,7 @@ Partial Public Class Form1
         End If
 
         isscanning = False
-        Invoke(New MethodInvoker(AddressOf ylabel24))
+        Invoke(New MethodInvoker(AddressOf showthreatstab))
 
     End Sub
 
@@ -557,92 +557,92 @@ Partial Public Class Form1
     ''' branch.
     ''' </summary>
     Private Sub regscan()
-        Invoke(New MethodInvoker(AddressOf ylabel25))
+        Invoke(New MethodInvoker(AddressOf showregistryscan))
         On Error Resume Next
         loadregdb()
         For o = 0 To reglist.Count - 1
             ' A rule whose check throws (a key that cannot be opened for writing, value data of
             ' another type) is not listed: the scan goes on with the next rule.
             On Error GoTo nextrule
-            Dim nufy As New i With {
-                .gf = Me
+            Dim entry As New RegistryEntry With {
+                .form = Me
             }
-            nufy.ge = reglist(o).Split("|")
-            If nufy.ge(0) = "key" Then
-                If nufy.ge(1) = "hkml" Then
+            entry.fields = reglist(o).Split("|")
+            If entry.fields(0) = "key" Then
+                If entry.fields(1) = "hkml" Then
                     ' The key is opened for writing, so the check needs write access to it.
-                    If My.Computer.Registry.LocalMachine.OpenSubKey(nufy.ge(2), True) Is Nothing = False Then
-                        If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" + nufy.ge(2)) Then
+                    If My.Computer.Registry.LocalMachine.OpenSubKey(entry.fields(2), True) Is Nothing = False Then
+                        If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" + entry.fields(2)) Then
 
-                            Invoke(New MethodInvoker(AddressOf nufy.gg))
-                            Invoke(New MethodInvoker(AddressOf ylabel26))
+                            Invoke(New MethodInvoker(AddressOf entry.localmachinekey))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
-                ElseIf nufy.ge(1) = "hku" Then
-                    If My.Computer.Registry.Users.OpenSubKey(nufy.ge(2), True) Is Nothing = False Then
-                        If Not localwhitelist.Contains("HKEY_USERS\" + nufy.ge(2)) Then
-                            Invoke(New MethodInvoker(AddressOf nufy.gh))
-                            Invoke(New MethodInvoker(AddressOf ylabel27))
+                ElseIf entry.fields(1) = "hku" Then
+                    If My.Computer.Registry.Users.OpenSubKey(entry.fields(2), True) Is Nothing = False Then
+                        If Not localwhitelist.Contains("HKEY_USERS\" + entry.fields(2)) Then
+                            Invoke(New MethodInvoker(AddressOf entry.userskey))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
-                ElseIf nufy.ge(1) = "hkcu" Then
-                    If My.Computer.Registry.CurrentUser.OpenSubKey(nufy.ge(2), True) Is Nothing = False Then
-                        If Not localwhitelist.Contains("HKEY_CURRENT_USER\" + nufy.ge(2)) Then
-                            Invoke(New MethodInvoker(AddressOf nufy.gi))
-                            Invoke(New MethodInvoker(AddressOf ylabel28))
+                ElseIf entry.fields(1) = "hkcu" Then
+                    If My.Computer.Registry.CurrentUser.OpenSubKey(entry.fields(2), True) Is Nothing = False Then
+                        If Not localwhitelist.Contains("HKEY_CURRENT_USER\" + entry.fields(2)) Then
+                            Invoke(New MethodInvoker(AddressOf entry.currentuserkey))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
-                ElseIf nufy.ge(1) = "hkcr" Then
-                    If My.Computer.Registry.ClassesRoot.OpenSubKey(nufy.ge(2), True) Is Nothing = False Then
-                        If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" + nufy.ge(2)) Then
-                            Invoke(New MethodInvoker(AddressOf nufy.gj))
-                            Invoke(New MethodInvoker(AddressOf ylabel29))
+                ElseIf entry.fields(1) = "hkcr" Then
+                    If My.Computer.Registry.ClassesRoot.OpenSubKey(entry.fields(2), True) Is Nothing = False Then
+                        If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" + entry.fields(2)) Then
+                            Invoke(New MethodInvoker(AddressOf entry.classesrootkey))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
-                ElseIf nufy.ge(1) = "hkcc" Then
-                    If My.Computer.Registry.CurrentConfig.OpenSubKey(nufy.ge(2), True) Is Nothing = False Then
-                        If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" + nufy.ge(2)) Then
+                ElseIf entry.fields(1) = "hkcc" Then
+                    If My.Computer.Registry.CurrentConfig.OpenSubKey(entry.fields(2), True) Is Nothing = False Then
+                        If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" + entry.fields(2)) Then
 
-                            Invoke(New MethodInvoker(AddressOf nufy.gk))
-                            Invoke(New MethodInvoker(AddressOf ylabel30))
+                            Invoke(New MethodInvoker(AddressOf entry.currentconfigkey))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
                 End If
             Else
-                If nufy.ge(1) = "hkml" Then
-                    If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
-                        If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                            Invoke(New MethodInvoker(AddressOf nufy.gl))
-                            Invoke(New MethodInvoker(AddressOf ylabel31))
+                If entry.fields(1) = "hkml" Then
+                    If My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\" + entry.fields(2), entry.fields(3), Nothing) = entry.fields(4) Then
+                        If Not localwhitelist.Contains("HKEY_LOCAL_MACHINE\" + entry.fields(2) + "\" + entry.fields(3)) Then
+                            Invoke(New MethodInvoker(AddressOf entry.localmachinevalue))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
-                ElseIf nufy.ge(1) = "hku" Then
-                    If Not localwhitelist.Contains("HKEY_USERS\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.GetValue("HKEY_USERS\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
+                ElseIf entry.fields(1) = "hku" Then
+                    If Not localwhitelist.Contains("HKEY_USERS\" + entry.fields(2) + "\" + entry.fields(3)) Then
+                        If My.Computer.Registry.GetValue("HKEY_USERS\" + entry.fields(2), entry.fields(3), Nothing) = entry.fields(4) Then
 
-                            Invoke(New MethodInvoker(AddressOf nufy.gm))
-                            Invoke(New MethodInvoker(AddressOf ylabel32))
+                            Invoke(New MethodInvoker(AddressOf entry.usersvalue))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
-                ElseIf nufy.ge(1) = "hkcu" Then
-                    If Not localwhitelist.Contains("HKEY_CURRENT_USER\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
-                            Invoke(New MethodInvoker(AddressOf nufy.gn))
-                            Invoke(New MethodInvoker(AddressOf ylabel33))
+                ElseIf entry.fields(1) = "hkcu" Then
+                    If Not localwhitelist.Contains("HKEY_CURRENT_USER\" + entry.fields(2) + "\" + entry.fields(3)) Then
+                        If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" + entry.fields(2), entry.fields(3), Nothing) = entry.fields(4) Then
+                            Invoke(New MethodInvoker(AddressOf entry.currentuservalue))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
-                ElseIf nufy.ge(1) = "hkcr" Then
-                    If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.GetValue("HKEY_CLASSES_ROOT\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
-                            Invoke(New MethodInvoker(AddressOf nufy.go))
-                            Invoke(New MethodInvoker(AddressOf ylabel34))
+                ElseIf entry.fields(1) = "hkcr" Then
+                    If Not localwhitelist.Contains("HKEY_CLASSES_ROOT\" + entry.fields(2) + "\" + entry.fields(3)) Then
+                        If My.Computer.Registry.GetValue("HKEY_CLASSES_ROOT\" + entry.fields(2), entry.fields(3), Nothing) = entry.fields(4) Then
+                            Invoke(New MethodInvoker(AddressOf entry.classesrootvalue))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
-                ElseIf nufy.ge(1) = "hkcc" Then
-                    If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" + nufy.ge(2) + "\" + nufy.ge(3)) Then
-                        If My.Computer.Registry.GetValue("HKEY_CURRENT_CONFIG\" + nufy.ge(2), nufy.ge(3), Nothing) = nufy.ge(4) Then
-                            Invoke(New MethodInvoker(AddressOf nufy.gp))
-                            Invoke(New MethodInvoker(AddressOf ylabel35))
+                ElseIf entry.fields(1) = "hkcc" Then
+                    If Not localwhitelist.Contains("HKEY_CURRENT_CONFIG\" + entry.fields(2) + "\" + entry.fields(3)) Then
+                        If My.Computer.Registry.GetValue("HKEY_CURRENT_CONFIG\" + entry.fields(2), entry.fields(3), Nothing) = entry.fields(4) Then
+                            Invoke(New MethodInvoker(AddressOf entry.currentconfigvalue))
+                            Invoke(New MethodInvoker(AddressOf showthreatcount))
                         End If
                     End If
                 End If
