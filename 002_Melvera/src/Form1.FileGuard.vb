@@ -227,18 +227,18 @@ Partial Public Class Form1
                                                     ' This is a background thread, so every form update
                                                     ' is marshalled onto the UI thread with Invoke.
                                                     ' Invoke blocks until the UI call returns.
-                                                    Me.Invoke(New myDelegate(AddressOf resultstabclean))
+                                                    Me.Invoke(New myDelegate(AddressOf hashaction))
                                                     If My.Settings.gamemode = False Then
                                                         rtpalert = True
-                                                        Me.Invoke(New myDelegate(AddressOf rtpalerttab))
-                                                        Me.Invoke(New myDelegate(AddressOf rtpalert1))
+                                                        Me.Invoke(New myDelegate(AddressOf showrtpthreat))
+                                                        Me.Invoke(New myDelegate(AddressOf alertactiontaken))
                                                     End If
                                                 Else
                                                     If My.Settings.fgaction = "Ask the User" Then
                                                         If My.Settings.gamemode = False Then
                                                             rtpalert = True
-                                                            Me.Invoke(New myDelegate(AddressOf resultstabremove))
-                                                            Me.Invoke(New myDelegate(AddressOf rtpalert2))
+                                                            Me.Invoke(New myDelegate(AddressOf hashask))
+                                                            Me.Invoke(New myDelegate(AddressOf alertfound))
                                                         End If
                                                     End If
                                                 End If
@@ -287,9 +287,9 @@ Partial Public Class Form1
                                                 If sigdetect1 = 1 Then
                                                     sigdetect1 = 0
                                                     rtpalert = True
-                                                    Me.Invoke(New myDelegate(AddressOf adware))
-                                                    Me.Invoke(New myDelegate(AddressOf rtpalerttab))
-                                                    Me.Invoke(New myDelegate(AddressOf rtpalert3))
+                                                    Me.Invoke(New myDelegate(AddressOf adwarethreat))
+                                                    Me.Invoke(New myDelegate(AddressOf showrtpthreat))
+                                                    Me.Invoke(New myDelegate(AddressOf alertvendor))
                                                     byt = ""
                                                 Else
                                                     ' An empty dump means the content was never loaded
@@ -337,9 +337,9 @@ Partial Public Class Form1
                                                                                                 If My.Settings.fghlevel = "Low" Then
                                                                                                     If bytec > 2 Then
                                                                                                         rtpalert = True
-                                                                                                        Me.Invoke(New myDelegate(AddressOf adware))
-                                                                                                        Me.Invoke(New myDelegate(AddressOf rtpalert4))
-                                                                                                        Me.Invoke(New myDelegate(AddressOf rtpalerttab))
+                                                                                                        Me.Invoke(New myDelegate(AddressOf adwarethreat))
+                                                                                                        Me.Invoke(New myDelegate(AddressOf alertheurlow))
+                                                                                                        Me.Invoke(New myDelegate(AddressOf showrtpthreat))
                                                                                                         Exit For
                                                                                                     End If
                                                                                                 Else
@@ -347,9 +347,9 @@ Partial Public Class Form1
                                                                                                         setting = s(1)
                                                                                                     Else
                                                                                                         rtpalert = True
-                                                                                                        Me.Invoke(New myDelegate(AddressOf adware2))
-                                                                                                        Me.Invoke(New myDelegate(AddressOf rtpalert5))
-                                                                                                        Me.Invoke(New myDelegate(AddressOf rtpalerttab))
+                                                                                                        Me.Invoke(New myDelegate(AddressOf heuradware))
+                                                                                                        Me.Invoke(New myDelegate(AddressOf alertheurhigh))
+                                                                                                        Me.Invoke(New myDelegate(AddressOf showrtpthreat))
                                                                                                         Exit For
                                                                                                     End If
                                                                                                 End If
@@ -363,9 +363,9 @@ Partial Public Class Form1
                                                                                                     If My.Settings.fghlevel = "Low" Then
                                                                                                         If bytec > 2 Then
                                                                                                             rtpalert = True
-                                                                                                            Me.Invoke(New myDelegate(AddressOf adware3))
-                                                                                                            Me.Invoke(New myDelegate(AddressOf rtpalert6))
-                                                                                                            Me.Invoke(New myDelegate(AddressOf rtpalerttab))
+                                                                                                            Me.Invoke(New myDelegate(AddressOf heursuspicious))
+                                                                                                            Me.Invoke(New myDelegate(AddressOf alertheurlow))
+                                                                                                            Me.Invoke(New myDelegate(AddressOf showrtpthreat))
                                                                                                             Exit For
                                                                                                         End If
                                                                                                     Else
@@ -373,9 +373,9 @@ Partial Public Class Form1
                                                                                                             setting = s(1)
                                                                                                         Else
                                                                                                             rtpalert = True
-                                                                                                            Me.Invoke(New myDelegate(AddressOf adware4))
-                                                                                                            Me.Invoke(New myDelegate(AddressOf rtpalert7))
-                                                                                                            Me.Invoke(New myDelegate(AddressOf rtpalerttab))
+                                                                                                            Me.Invoke(New myDelegate(AddressOf heursuspicious))
+                                                                                                            Me.Invoke(New myDelegate(AddressOf alertheurhigh))
+                                                                                                            Me.Invoke(New myDelegate(AddressOf showrtpthreat))
                                                                                                             Exit For
                                                                                                         End If
                                                                                                     End If
@@ -399,9 +399,9 @@ Partial Public Class Form1
                                                                                 If My.Settings.fghlevel = "Medium" Then
                                                                                     If bytec > 1 Then
                                                                                         rtpalert = True
-                                                                                        Me.Invoke(New myDelegate(AddressOf hc))
-                                                                                        Me.Invoke(New myDelegate(AddressOf rtpalertng))
-                                                                                        Me.Invoke(New myDelegate(AddressOf rtpalerttab))
+                                                                                        Me.Invoke(New myDelegate(AddressOf heurgeneric))
+                                                                                        Me.Invoke(New myDelegate(AddressOf alertheurmedium))
+                                                                                        Me.Invoke(New myDelegate(AddressOf showrtpthreat))
                                                                                     End If
                                                                                 End If
                                                                             End If

@@ -166,19 +166,19 @@ Partial Public Class Form1
                 localways.Remove(item)
                 If My.Settings.fgaction = "Clean" Or My.Settings.fgaction = "Quarantine" Or My.Settings.fgaction = "Remove" Then
 
-                    Invoke(New myDelegate(AddressOf resultstabclean))
+                    Invoke(New myDelegate(AddressOf hashaction))
                     If My.Settings.gamemode = False Then
                         rtpalert = True
-                        Invoke(New myDelegate(AddressOf rtpalerttab))
-                        Invoke(New myDelegate(AddressOf rtpalert1))
+                        Invoke(New myDelegate(AddressOf showrtpthreat))
+                        Invoke(New myDelegate(AddressOf alertactiontaken))
                     Else
 
                     End If
                 ElseIf My.Settings.fgaction = "Ask the User" Then
                     If My.Settings.gamemode = False Then
                         rtpalert = True
-                        Invoke(New myDelegate(AddressOf resultstabremove))
-                        Invoke(New myDelegate(AddressOf rtpalert2))
+                        Invoke(New myDelegate(AddressOf hashask))
+                        Invoke(New myDelegate(AddressOf alertfound))
 
                     Else
 
@@ -203,9 +203,9 @@ Partial Public Class Form1
                                                 If My.Settings.gamemode = False Then
 
                                                     rtpalert = True
-                                                    Invoke(New myDelegate(AddressOf adware2))
-                                                    Invoke(New myDelegate(AddressOf rtpalert5))
-                                                    Invoke(New myDelegate(AddressOf rtpalerttab))
+                                                    Invoke(New myDelegate(AddressOf heuradware))
+                                                    Invoke(New myDelegate(AddressOf alertheurhigh))
+                                                    Invoke(New myDelegate(AddressOf showrtpthreat))
                                                     Exit For
                                                 Else
                                                 End If
@@ -214,10 +214,10 @@ Partial Public Class Form1
                                                     localways.Remove(item)
                                                     If My.Settings.gamemode = False Then
                                                         rtpalert = True
-                                                        Invoke(New myDelegate(AddressOf adware4))
-                                                        Invoke(New myDelegate(AddressOf rtpalert7))
+                                                        Invoke(New myDelegate(AddressOf heursuspicious))
+                                                        Invoke(New myDelegate(AddressOf alertheurhigh))
 
-                                                        Invoke(New myDelegate(AddressOf rtpalerttab))
+                                                        Invoke(New myDelegate(AddressOf showrtpthreat))
 
 
                                                         Exit For
@@ -257,7 +257,7 @@ skipper:
         localways.Clear()
         proclist.Clear()
         ignorelist.Clear()
-        Invoke(New MethodInvoker(AddressOf deactivaterts))
+        Invoke(New MethodInvoker(AddressOf closeinitialscan))
         Invoke(New MethodInvoker(AddressOf thread5.Start))
 
 

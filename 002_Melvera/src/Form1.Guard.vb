@@ -23,7 +23,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' A known-bad hash with fgaction Clean, Quarantine or Remove: the action is taken on the file.
     ''' </summary>
-    Private Sub resultstabclean()
+    Private Sub hashaction()
         rtpsetthreat("Trojan.Generic")
         delab(element, My.Settings.fgaction)
     End Sub
@@ -31,13 +31,13 @@ Partial Public Class Form1
     ''' <summary>
     ''' A known-bad hash with fgaction "Ask the User": the alert shows the choice.
     ''' </summary>
-    Private Sub resultstabremove()
+    Private Sub hashask()
         rtpsetthreat("Trojan.Generic")
         rtpthreat.askuser(True)
-        rtpalerttab()
+        showrtpthreat()
     End Sub
 
-    Private Sub rtpalerttab()
+    Private Sub showrtpthreat()
         rtpthreat.Show()
     End Sub
 
@@ -45,7 +45,7 @@ Partial Public Class Form1
     ''' Signed by a vendor from malvendor.db (its label is in adwaredetection), a .tmp file, or the
     ''' Low level's adware pattern.
     ''' </summary>
-    Private Sub adware()
+    Private Sub adwarethreat()
         If adwaredetection <> "" Then
             rtpsetthreat(adwaredetection)
             adwaredetection = ""
@@ -55,31 +55,26 @@ Partial Public Class Form1
         rtpthreat.askuser(True)
     End Sub
 
-    Private Sub adware2()
+    Private Sub heuradware()
         rtpsetthreat("Heur.Adware")
         rtpthreat.askuser(True)
     End Sub
 
-    Private Sub adware3()
+    Private Sub heursuspicious()
         rtpsetthreat("Heur.Suspicious")
         rtpthreat.askuser(True)
     End Sub
 
-    Private Sub adware4()
-        rtpsetthreat("Heur.Suspicious")
-        rtpthreat.askuser(True)
-    End Sub
-
-    Private Sub hc()
+    Private Sub heurgeneric()
         rtpsetthreat("Heur.Generic")
         rtpthreat.askuser(True)
     End Sub
 
     ''' <summary>
-    ''' The alert's message: rtpalert1 the action fgaction took, rtpalert2 the choice, rtpalert3 the
-    ''' vendor, rtpalert4-7 and rtpalertng the heuristic level (Low, High, Medium).
+    ''' The alert's message: the action fgaction took, the choice, the vendor, or the heuristic
+    ''' level (Low, High, Medium).
     ''' </summary>
-    Private Sub rtpalert1()
+    Private Sub alertactiontaken()
         rtpthreat.askuser(False)
         If My.Settings.fgaction = "Clean" Then
             rtpthreat.Label4.Text = rtpthreat.cleaned
@@ -90,31 +85,23 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub rtpalert2()
+    Private Sub alertfound()
         rtpthreat.Label4.Text = rtpthreat.found
     End Sub
 
-    Private Sub rtpalert3()
+    Private Sub alertvendor()
         rtpthreat.Label4.Text = rtpthreat.vendor
     End Sub
 
-    Private Sub rtpalert4()
+    Private Sub alertheurlow()
         rtpthreat.Label4.Text = rtpthreat.heurlow
     End Sub
 
-    Private Sub rtpalert5()
+    Private Sub alertheurhigh()
         rtpthreat.Label4.Text = rtpthreat.heurhigh
     End Sub
 
-    Private Sub rtpalert6()
-        rtpthreat.Label4.Text = rtpthreat.heurlow
-    End Sub
-
-    Private Sub rtpalert7()
-        rtpthreat.Label4.Text = rtpthreat.heurhigh
-    End Sub
-
-    Private Sub rtpalertng()
+    Private Sub alertheurmedium()
         rtpthreat.Label4.Text = rtpthreat.heurmedium
     End Sub
 
@@ -137,7 +124,7 @@ Partial Public Class Form1
         delab(virus, action)
     End Sub
 
-    Private Sub deactivaterts()
+    Private Sub closeinitialscan()
         initialscan.Close()
     End Sub
 

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Shown by prepproc on the first run while initialscana checks the running programs; Form1's
-''' deactivaterts closes it when the check ends.
+''' closeinitialscan closes it when the check ends.
 ''' </summary>
 Public Class initialscan
     Dim drag As Boolean
