@@ -89,9 +89,9 @@ Public Class ScannerTests
         Pump(200)
     End Sub
 
-    ''' <summary>A custom scan of a folder or file as the program starts it (usbscan3).</summary>
+    ''' <summary>A custom scan of a folder or file as the program starts it (usbscan).</summary>
     Private Function Custom(Optional target As String = Nothing) As Dictionary(Of String, String)
-        F.usbscan3(If(target, dir))
+        F.usbscan(If(target, dir))
         WaitScanEnd()
         Return Found()
     End Function
@@ -343,8 +343,8 @@ Public Class ScannerTests
     End Sub
 
     ''' <summary>
-    ''' Full scan: every ready drive through foo, to its end. Under Linux the drives are "/" and its
-    ''' mounts, with /proc and /dev files that never end when read.
+    ''' Full scan: every ready drive through listfiles, to its end. Under Linux the drives are "/"
+    ''' and its mounts, with /proc and /dev files that never end when read.
     ''' </summary>
     <Fact>
     Public Sub FullScanOfEveryDriveEndsAndFindsAPlantedFile()
@@ -374,7 +374,7 @@ Public Class ScannerTests
                                          End Sub
         For Each resumeIt In {True, False}
             AddHandler F.threats.TextChanged, pauseAtTwo
-            F.usbscan3(dir)
+            F.usbscan(dir)
             Assert.True(WaitUntil(Function() F.Button14.Text = "Resume Scan"))
             RemoveHandler F.threats.TextChanged, pauseAtTwo
             Pump(300)
@@ -543,7 +543,7 @@ Public Class ScannerTests
     Public Sub NoScanStartsWhileAnotherRuns()
         MakeFile("x.bin", "harmless")
         Dim quick = GetF(F, "quick")
-        F.usbscan3(dir)
+        F.usbscan(dir)
         ' The scan waits for the UI thread (Invoke) before it can end, so it still runs here.
         Dim seen As New List(Of String)
         Using AutoClose(seen)

@@ -90,7 +90,7 @@ Public Class UpdateTests
                     Assert.Equal(0, told)
                     Assert.False(f.Button11.Visible)
 
-                    f.usbscan3(dir)
+                    f.usbscan(dir)
                     Assert.True(WaitUntil(Function() Not f.isscanning, 60000), "scan did not end")
                     Assert.Contains(f.ListView1.Items.Cast(Of ListViewItem), Function(i) i.Text = sample)
                     Directory.Delete(dir, True)

@@ -11,7 +11,7 @@ Public Class uninstaller
     ''' </summary>
     Dim cdrive As String = Path.GetPathRoot(Application.StartupPath)
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub uninstaller_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.ShowInTaskbar = False
         Me.Hide()
         Dim lngread As IO.StreamReader

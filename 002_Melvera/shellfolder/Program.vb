@@ -2,7 +2,7 @@
 ''' shellfolder.exe: the Explorer menu command for a folder ("<folder>\shellfolder.exe" "%1",
 ''' written by Form1 under HKEY_CLASSES_ROOT\Folder\Shell\telvevik_context\Command). It hands the
 ''' chosen path to the running Telvevik: the path goes to appData\telvevik\antivirus\rscan, which
-''' Form1's Timer4 takes and scans with usbscan3.
+''' Form1's Timer4 takes and scans with usbscan.
 ''' </summary>
 Module Program
     Sub Main(args As String())

@@ -164,7 +164,7 @@ Partial Public Class Form1
 #End Region
 
 #Region "Custom Drive Scan"
-    Public Sub usbscan3(deviceletter As String)
+    Public Sub usbscan(deviceletter As String)
         ' A scan is not started while an update is running. The Button5 caption shows whether one
         ' is.
         If Button5.Text <> updatecap Then
@@ -228,7 +228,7 @@ Partial Public Class Form1
                     ' Write the strings to the file, each on its own line.
                     writeline.WriteLine(linec)
                     writeline.Close()
-                    xx = neww
+                    lastquarantined = neww
                     File.Delete(virus)
                 End If
             Catch ex As Exception
@@ -259,7 +259,7 @@ Partial Public Class Form1
                     ' Write the strings to the file, each on its own line.
                     writeline.WriteLine(linec)
                     writeline.Close()
-                    xx = neww
+                    lastquarantined = neww
                     File.Copy(virus, neww)
                     File.Delete(virus)
                 End If
@@ -300,7 +300,7 @@ Partial Public Class Form1
     ''' deeper than that are not added. Paths already in scannerlist are skipped, so ffcount counts
     ''' only new files.
     ''' </summary>
-    Private Sub foo(ByVal aDir As String)
+    Private Sub listfiles(ByVal aDir As String)
         ' Any error, such as a folder that access is denied to, continues with the next statement
         ' instead of ending the walk.
         On Error Resume Next
@@ -542,13 +542,6 @@ Partial Public Class Form1
         Catch ex As Exception
         End Try
     End Sub
-    ''' <summary>
-    ''' Assigns value to target and returns it, so an assignment can be used inside an expression.
-    ''' </summary>
-    Public Shared Function InlineAssignHelper(Of T)(ByRef target As T, ByVal value As T) As T
-        target = value
-        Return value
-    End Function
 
 #Region "File badge  Check"
     ''' <summary>

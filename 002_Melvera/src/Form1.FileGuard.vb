@@ -45,7 +45,7 @@ Partial Public Class Form1
                             rtpremove.Add(element)
                         End SyncLock
                         Dim GBI As Boolean = False
-                        Dim crap As Integer = 0
+                        Dim infolder As Integer = 0
                         Dim bytesize As String
                         Dim extension As String = Path.GetExtension(element).ToLower
                         If System.IO.File.Exists(element) Then
@@ -64,11 +64,11 @@ Partial Public Class Form1
                                             i = i + "\"
                                         End If
                                         If element.StartsWith(i) Then
-                                            crap = 1
+                                            infolder = 1
                                         End If
                                     End If
                                 Next
-                                If crap <> 1 Then
+                                If infolder <> 1 Then
                                     ' Files with these extensions are never screened.
                                     If extension = ".infected" Or extension = ".wid" Or extension = ".ci" Or extension = ".dir" Or extension = ".log" Or extension = ".txt" Or extension = ".db" Then
                                     Else

@@ -64,14 +64,14 @@ Partial Public Class Form1
         If scanrefused() Then Exit Sub
         FolderBrowserDialog1.Description = selectdir
         If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        ' customsca skips the registry scan, as for usbscan3.
+        ' iscustomscan skips the registry scan, as for usbscan.
         scanprep(True)
         custom = New Thread(AddressOf customscan)
         scanthread(custom)
     End Sub
 
     ''' <summary>
-    ''' A scan does not start while an update runs (Button5 shows it, as usbscan3 checks) or while
+    ''' A scan does not start while an update runs (Button5 shows it, as usbscan checks) or while
     ''' another scan runs.
     ''' </summary>
     Private Function scanrefused() As Boolean
@@ -87,13 +87,13 @@ Partial Public Class Form1
     End Function
 
     ''' <summary>
-    ''' The resets before a scan thread starts (the buttons, usbscan3, the scheduled scan);
+    ''' The resets before a scan thread starts (the buttons, usbscan, the scheduled scan);
     ''' customscanflag skips the registry scan.
     ''' </summary>
     Private Sub scanprep(customscanflag As Boolean)
         scanoptions(False)
         cancelbtn = False
-        customsca = customscanflag
+        iscustomscan = customscanflag
         viruss = loadingscan
         ListView1.Items.Clear()
         scanned = "0"
@@ -141,25 +141,25 @@ Partial Public Class Form1
         scanner()
     End Sub
 
-    ''' <summary>Full scan: every ready drive, through foo.</summary>
+    ''' <summary>Full scan: every ready drive, through listfiles.</summary>
     Private Sub fullscan()
         For Each drive As DriveInfo In DriveInfo.GetDrives()
             If drive.IsReady Then
-                foo(drive.RootDirectory.FullName)
+                listfiles(drive.RootDirectory.FullName)
             End If
         Next
         scanner()
     End Sub
 
     ''' <summary>
-    ''' Custom scan (Button4, usbscan3): FolderBrowserDialog1's folder through foo. A file (the
+    ''' Custom scan (Button4, usbscan): FolderBrowserDialog1's folder through listfiles. A file (the
     ''' right-click scan of a file) is queued as it is.
     ''' </summary>
     Private Sub customscan()
         If File.Exists(FolderBrowserDialog1.SelectedPath) Then
             scannerlist.Add(FolderBrowserDialog1.SelectedPath)
         Else
-            foo(FolderBrowserDialog1.SelectedPath)
+            listfiles(FolderBrowserDialog1.SelectedPath)
         End If
         scanner()
     End Sub
@@ -175,7 +175,7 @@ Partial Public Class Form1
         ProgressBar2.Value = Math.Min(CInt(scanned), ProgressBar2.Maximum)
     End Sub
 
-    ''' <summary>The scan threads (usbscan3 runs on custom) that are still running.</summary>
+    ''' <summary>The scan threads (usbscan runs on custom) that are still running.</summary>
     Private Function runningscans() As List(Of Thread)
         Dim list As New List(Of Thread)
         For Each t As Thread In {quick, full, custom}
@@ -221,7 +221,7 @@ Partial Public Class Form1
         Timer1.Stop()
         watch.Stop()
         isscanning = False
-        customsca = False
+        iscustomscan = False
         Button14.Text = pause
         Button14.Enabled = False
         Button10.Enabled = False

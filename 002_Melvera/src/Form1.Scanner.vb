@@ -13,10 +13,10 @@ Partial Public Class Form1
         On Error Resume Next
         ' The registry scan runs unless this is a custom scan. The flag is reset so that the next
         ' scan includes the registry again.
-        If customsca = False Then
+        If iscustomscan = False Then
             regscan()
         Else
-            customsca = False
+            iscustomscan = False
         End If
 
         dirdb.Clear()

@@ -145,7 +145,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Every 5 seconds: a path left by the Explorer menu is taken into rscan and scanned with
-    ''' usbscan3. While a scan runs the file waits for a later tick.
+    ''' usbscan. While a scan runs the file waits for a later tick.
     ''' </summary>
     Private Sub Timer4_Tick(sender As Object, e As EventArgs) Handles Timer4.Tick
         If isscanning Then Exit Sub
@@ -156,7 +156,7 @@ Partial Public Class Form1
                 If rscan <> "" Then
                     Me.ShowInTaskbar = True
                     Me.Show()
-                    usbscan3(rscan)
+                    usbscan(rscan)
                 End If
             End If
         Catch ex As Exception

@@ -106,7 +106,7 @@ Partial Public Class Form1
     Dim mousex As Integer
     Dim mousey As Integer
     Dim adwaredetection As String
-    Public xx As String
+    Public lastquarantined As String
     Dim processcount As String
     ''' <summary>
     ''' Each list is created empty with the form. List(Of String) has no internal locking, so a list
@@ -178,7 +178,7 @@ Partial Public Class Form1
     Public scanallow As Boolean
     Public settallow As Boolean
     Dim cancelbtn As Boolean
-    Dim customsca As Boolean
+    Dim iscustomscan As Boolean
     Public startupalertb As Boolean
     Public rtpalert As Boolean
     Dim rcount As String

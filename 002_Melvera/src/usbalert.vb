@@ -159,7 +159,7 @@ Public Class usbalert
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Try
             If Not Form1.isscanning Then
-                Form1.usbscan3(Label1.Text)
+                Form1.usbscan(Label1.Text)
             Else
                 MsgBox(anotherscan)
             End If
