@@ -355,9 +355,9 @@ Public Class BehaviourTests
     Public Sub FirstRunInGameModeKeepsAHeuristicMatchOffTheWhitelist()
         Guard(Sub(f)
                   Dim bytelist = DirectCast(GetF(f, "bytelist"), List(Of String)), saved = bytelist.ToList()
-                  Dim t5 As New Thread(Sub()
+                  Dim postthread As New Thread(Sub()
                                        End Sub)
-                  SetF(f, "thread5", t5)
+                  SetF(f, "postinitialthread", postthread)
                   SetF(f, "element", Nothing)
                   Dim p = Run(Make("heur" & Now.Ticks))
                   Try
@@ -374,7 +374,7 @@ Public Class BehaviourTests
                           pr.WaitForExit()
                       Next
                       File.WriteAllText(p, "MZ HEUR " & Now.Ticks)
-                      Assert.True(WaitUntil(Function() t5.ThreadState <> System.Threading.ThreadState.Unstarted, 120000))
+                      Assert.True(WaitUntil(Function() postthread.ThreadState <> System.Threading.ThreadState.Unstarted, 120000))
                       Assert.DoesNotContain(p, File.ReadAllLines(Path.Combine(AppDir, "localwhitelist.db")))
                   Finally
                       bytelist.Clear() : bytelist.AddRange(saved)

@@ -365,9 +365,9 @@ Public Class FileGuardTests
         md5s.Clear()
         md5s.Add(HashOf(prog))
         ' postinitial (the watcher and a second rtpthread) is not started again in the tests.
-        Dim t5 As New Thread(Sub()
+        Dim postthread As New Thread(Sub()
                              End Sub)
-        SetF(f, "thread5", t5)
+        SetF(f, "postinitialthread", postthread)
         Dim running = Process.Start(prog, "120")
         Try
             bytelist.Clear()
@@ -379,7 +379,7 @@ Public Class FileGuardTests
             Assert.True(WaitUntil(Function() Alert() IsNot Nothing AndAlso Alert().Label4.Text = Alert().cleaned, 120000))
             Assert.Equal(prog, Alert().Label1.Text)
             Alert().Close()
-            Assert.True(WaitUntil(Function() t5.ThreadState <> System.Threading.ThreadState.Unstarted, 120000))
+            Assert.True(WaitUntil(Function() postthread.ThreadState <> System.Threading.ThreadState.Unstarted, 120000))
             Assert.Null(Application.OpenForms.OfType(Of Melvera.initialscan)().FirstOrDefault())
             Dim wl = File.ReadAllLines(Path.Combine(AppDir, "localwhitelist.db"))
             Assert.Contains(Process.GetCurrentProcess().MainModule.FileName, wl)

@@ -28,7 +28,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The cloud scan found more bad than good votes: hidalert with the "smart2" texts.
     ''' </summary>
-    Private Sub showsmartalert2(path As String)
+    Private Sub showcloudalert(path As String)
         showhid(path, "smart2", "Cloud: Malicious File")
     End Sub
 

@@ -104,7 +104,7 @@ Partial Public Class Form1
                                                                     If c1 - c2 < -1 Then
                                                                         startupalertb = True
                                                                         behdb.Add(prc.MainModule.FileName)
-                                                                        showsmartalert2(prc.MainModule.FileName)
+                                                                        showcloudalert(prc.MainModule.FileName)
                                                                     End If
                                                                 End If
                                                             End If

@@ -258,7 +258,7 @@ skipper:
         proclist.Clear()
         ignorelist.Clear()
         Invoke(New MethodInvoker(AddressOf closeinitialscan))
-        Invoke(New MethodInvoker(AddressOf thread5.Start))
+        Invoke(New MethodInvoker(AddressOf postinitialthread.Start))
 
 
     End Sub

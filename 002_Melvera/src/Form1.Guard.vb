@@ -18,7 +18,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Started by initialscana when the first-run check ends: postinitial starts the file guard.
     ''' </summary>
-    Dim thread5 As New Thread(AddressOf postinitial)
+    Dim postinitialthread As New Thread(AddressOf postinitial)
 
     ''' <summary>
     ''' A known-bad hash with fgaction Clean, Quarantine or Remove: the action is taken on the file.
