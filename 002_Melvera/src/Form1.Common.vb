@@ -240,7 +240,7 @@ Partial Public Class Form1
                     If IO.File.Exists(virus) Then
                         ' Used only when deleting has failed twice. The path is recorded in rtpdb
                         ' and the reboot prompt is shown.
-                        MoveFileEx(virus, Nothing, 4)
+                        MoveFileEx(virus, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
                         rtpdb.Add(Label1.Text)
                         rebootneed.Show()
                     End If
@@ -285,7 +285,7 @@ Partial Public Class Form1
                     End If
                 Catch ex2 As Exception
                     If IO.File.Exists(virus) Then
-                        MoveFileEx(virus, Nothing, 4)
+                        MoveFileEx(virus, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
                         rtpdb.Add(Label1.Text)
                         rebootneed.Show()
                     End If

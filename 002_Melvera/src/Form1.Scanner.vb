@@ -486,7 +486,7 @@ Partial Public Class Form1
             ' next reboot.
             If File.Exists(aa) Then
                 rtpdb.Add(Label1.Text)
-                MoveFileEx(aa, Nothing, 4)
+                MoveFileEx(aa, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
             End If
 
         End Try

@@ -84,7 +84,7 @@ Partial Public Class Form1
                                 End If
                             Catch
                                 If IO.File.Exists(ListView1.Items(i).Text) Then
-                                    MoveFileEx(ListView1.Items(i).Text, Nothing, 4)
+                                    MoveFileEx(ListView1.Items(i).Text, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
                                     rebootneed.Show()
                                 End If
                             End Try
@@ -281,7 +281,7 @@ Partial Public Class Form1
                             End If
                         Catch
                             If IO.File.Exists(Selectitem.Text) Then
-                                MoveFileEx(Selectitem.Text, Nothing, 4)
+                                MoveFileEx(Selectitem.Text, Nothing, MOVEFILE_DELAY_UNTIL_REBOOT)
                                 rebootneed.Show()
                             End If
                         End Try
