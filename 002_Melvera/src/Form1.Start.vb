@@ -5,9 +5,6 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'Form1 | Telvevik
-    'Form1 | Telvevik
-
     ''' <summary>Under Mono a rebuilt window (ShowInTaskbar) raises Load again: the start runs once.</summary>
     Dim loadstarted As Boolean
 
