@@ -264,7 +264,7 @@ Partial Public Class Form1
         files.Text = scanned
     End Sub
     ''' <summary>The threat count, after each detection (scanner and regscan) and at the end.</summary>
-    Private Sub showthreatcount()
+    Friend Sub showthreatcount()
         threats.Text = ListView1.Items.Count
     End Sub
     Private Sub showscantime()

@@ -21,11 +21,11 @@ Public Class ScannedFile
 
     ''' <summary>
     ''' A known-bad hash already quarantined by dela (cleanauto). No showthreatcount follows this
-    ''' one, so the threat count is set here.
+    ''' one, so the threat count is shown here.
     ''' </summary>
     Public Sub reportquarantined()
         additem("Trojan.Generic")
-        form.threats.Text = form.ListView1.Items.Count
+        form.showthreatcount()
     End Sub
 
     ''' <summary>A known-bad hash (viruslist.db, dailylist.db), only reported.</summary>
