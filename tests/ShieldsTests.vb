@@ -167,7 +167,11 @@ Public Class ShieldsTests
 
     <Fact>
     Public Sub TaskManagerListsTheProcessesAndKillsTheSelectedOne()
-        Dim child = Process.Start(New ProcessStartInfo("/bin/sleep", "120") With {.UseShellExecute = False})
+        ' The process whose row must go is not a child of the test process (its shell ends at
+        ' once), as Mono's WaitForExit waits only for its own children.
+        Dim starter = Process.Start(New ProcessStartInfo("/bin/sh", "-c 'sleep 120 & echo $!'") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim killed = starter.StandardOutput.ReadLine()
+        Assert.True(starter.WaitForExit(10000))
         ' Also selected: a process that is still listed after the kill, as its parent (the shell,
         ' become "sleep") never collects it.
         Dim keeper = Process.Start(New ProcessStartInfo("/bin/sh", "-c 'sleep 120 & echo $!; exec sleep 120'") With {.UseShellExecute = False, .RedirectStandardOutput = True})
@@ -177,17 +181,16 @@ Public Class ShieldsTests
         Try
             tm.Show()
             Assert.True(WaitUntil(Function() tm.Visible AndAlso tm.ListView1.Items.Count > 1))
-            row(CStr(child.Id)).Selected = True
+            row(killed).Selected = True
             row(kept).Selected = True
             Using AutoClose()
                 tm.Button9.PerformClick()
             End Using
-            Assert.True(child.WaitForExit(10000))
             ' The killed process's row goes, the row of the one still listed stays.
-            Assert.Null(row(CStr(child.Id)))
+            Assert.Null(row(killed))
             Assert.NotNull(row(kept))
         Finally
-            If Not child.HasExited Then child.Kill()
+            Process.Start("kill", killed).WaitForExit()
             keeper.Kill()
             tm.Close()
         End Try

@@ -261,9 +261,7 @@ Public Class Tmanager
                     areyousure.ShowDialog()
                 Else
                     Process.GetProcessById(item.SubItems(4).Text).Kill()
-                    ' Kill only starts the ending: wait for it, so that the row goes once the
-                    ' process has left the list.
-                    pp.WaitForExit(1000)
+                    waitgone(item.SubItems(4).Text)
                     move = 1
                     Dim pk() As Process = Process.GetProcesses
                     For Each p As Process In pk
@@ -275,6 +273,18 @@ Public Class Tmanager
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Ending a process only starts it: waits, at most 5 s, until the process has left the list,
+    ''' so that the kill handlers drop its row. WaitForExit does not wait for a process that this
+    ''' program did not start.
+    ''' </summary>
+    Private Sub waitgone(id As String)
+        For w As Integer = 1 To 50
+            If Not Process.GetProcesses.Any(Function(p) p.Id = id) Then Exit Sub
+            Threading.Thread.Sleep(100)
+        Next
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
@@ -309,7 +319,7 @@ Public Class Tmanager
                         ' below.
                         Dim pp As Process = Process.GetProcessById(item.SubItems(4).Text)
                         ZwTerminateProcess(pp.Handle, 0)
-                        pp.WaitForExit(1000)
+                        waitgone(item.SubItems(4).Text)
                         move = 1
                         Dim pk() As Process = Process.GetProcesses
                         For Each p As Process In pk
